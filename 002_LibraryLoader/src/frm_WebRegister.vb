@@ -1,0 +1,20 @@
+Public Class frm_WebRegister
+
+    Public Property WebAddress As String
+
+    Private Sub btn_Register_Click(sender As Object, e As EventArgs) Handles btn_Register.Click
+        Call Process.Start(WebAddress)
+        ' Set before Close so FormClosing sees OK and leaves the application running.
+        DialogResult = DialogResult.OK
+        Close()
+    End Sub
+
+    Private Sub frm_WebRegister_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing the dialog without registering quits the whole application.
+        If DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+            Call LL.NotifyIcon1.Dispose()
+            Call Application.Exit()
+        End If
+    End Sub
+
+End Class
