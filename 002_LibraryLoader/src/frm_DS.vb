@@ -18,15 +18,15 @@ Public Class frm_DS
         cbo_PrtLib.Items.Clear()
         ' getlib returns one "/"-separated string, so "A/B" becomes two items. 1 fills Components,
         ' 2 PCB and 3 Schematic.
-        Dim mySplt As String() = Split(dspcbLibList.Class1.getlib(1), "/")
+        Dim mySplt As String() = Split(dspcbLibList.LibraryList.getlib(1), "/")
         cbo_PrtLib.Items.AddRange(mySplt)
 
         cbo_PcbLib.Items.Clear()
-        mySplt = Split(dspcbLibList.Class1.getlib(2), "/")
+        mySplt = Split(dspcbLibList.LibraryList.getlib(2), "/")
         cbo_PcbLib.Items.AddRange(mySplt)
 
         cbo_SymLib.Items.Clear()
-        mySplt = Split(dspcbLibList.Class1.getlib(3), "/")
+        mySplt = Split(dspcbLibList.LibraryList.getlib(3), "/")
         cbo_SymLib.Items.AddRange(mySplt)
 
         If IO.File.Exists(Application.UserAppDataPath & "\..\DSPCB.xml") Then

@@ -32,13 +32,13 @@ Public Class frm_EPC
 
         cbo_PrtLib.Items.Clear()
         ' getlib returns names joined by "/", e.g. "A/B" gives two items.
-        objects = Split(epcLibList.Class1.getlib(1), "/")
+        objects = Split(epcLibList.LibraryListing.getlib(1), "/")
         cbo_PrtLib.Items.AddRange(objects)
         cbo_PcbLib.Items.Clear()
-        objects = Split(epcLibList.Class1.getlib(2), "/")
+        objects = Split(epcLibList.LibraryListing.getlib(2), "/")
         cbo_PcbLib.Items.AddRange(objects)
         cbo_SymLib.Items.Clear()
-        objects = Split(epcLibList.Class1.getlib(3), "/")
+        objects = Split(epcLibList.LibraryListing.getlib(3), "/")
         cbo_SymLib.Items.AddRange(objects)
 
         ' The lists must be filled before this, since saved names are selected by matching

@@ -114,6 +114,4 @@ Partial Public Class frm_KICAD
         End Function
     End Class
 
-    Public Property FEM As String
-
 End Class

@@ -89,15 +89,15 @@ Public Class frm_PULSONIX
             cbo_PrtLib.Items.Clear()
             ' The names are split on "/", so "A/B" gives two items. Index 1 fills Components, 2
             ' fills PCB and 3 fills Schematic Symbols.
-            inputarray = Split(plxLibList.Class1.getlib(1), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(1), "/")
             cbo_PrtLib.Items.AddRange(inputarray)
 
             cbo_PcbLib.Items.Clear()
-            inputarray = Split(plxLibList.Class1.getlib(2), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(2), "/")
             cbo_PcbLib.Items.AddRange(inputarray)
 
             cbo_SymLib.Items.Clear()
-            inputarray = Split(plxLibList.Class1.getlib(3), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(3), "/")
             cbo_SymLib.Items.AddRange(inputarray)
 
             ' A saved name that is not in the list, or Nothing, leaves no selection, so OK asks
@@ -270,7 +270,7 @@ loaderror2:
 
             cbo_PrtLib.Items.Clear()
             ' Split on an empty string still returns one element, so inputarray(0) always exists.
-            inputarray = Split(plxLibList.Class1.getlib(1), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(1), "/")
             cbo_PrtLib.Items.AddRange(inputarray)
             ' An empty saved element reads back as "", which also equals Nothing here.
             If Comp = Nothing Then
@@ -280,7 +280,7 @@ loaderror2:
             End If
 
             cbo_PcbLib.Items.Clear()
-            inputarray = Split(plxLibList.Class1.getlib(2), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(2), "/")
             cbo_PcbLib.Items.AddRange(inputarray)
             If Pcb = Nothing Then
                 cbo_PcbLib.SelectedItem = inputarray(0)
@@ -289,7 +289,7 @@ loaderror2:
             End If
 
             cbo_SymLib.Items.Clear()
-            inputarray = Split(plxLibList.Class1.getlib(3), "/")
+            inputarray = Split(plxLibList.LibraryList.getlib(3), "/")
             cbo_SymLib.Items.AddRange(inputarray)
             If Sch = Nothing Then
                 cbo_SymLib.SelectedItem = inputarray(0)

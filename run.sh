@@ -1,0 +1,16 @@
+#!/bin/bash
+# Starts Library Loader as a user runs it: builds it, lays out the stand-ins (stubs/setup.sh),
+# starts Xvfb when there is no display, and runs it under Mono. Arguments go to the program
+# (for example /minimized).
+set -e
+cd "$(dirname "$0")"
+dotnet build 002_LibraryLoader/src/LibraryLoader.vbproj -c Release -v q -nologo
+out="$(pwd)/002_LibraryLoader/src/bin/Release/net48"
+bash stubs/setup.sh "$out"
+if [ -z "$DISPLAY" ]; then
+    Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
+    export DISPLAY=:99
+    sleep 1
+fi
+export MONO_IOMAP=all
+exec mono "$out/Library Loader.exe" "$@"

@@ -1,0 +1,18 @@
+#!/bin/bash
+# Builds everything and runs all tests under Mono, on Xvfb when there is no display, with a
+# throw-away home (settings, Mono registry) and the stand-ins from stubs/.
+set -e
+cd "$(dirname "$0")"
+root="$(pwd)"
+dotnet build LibraryLoader.slnx -c Release -v q -nologo
+runner="$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)"
+export HOME="$(mktemp -d)" MONO_IOMAP=all
+trap 'kill $(jobs -p) 2>/dev/null; rm -rf "$HOME"' EXIT
+if [ -z "$DISPLAY" ]; then
+    Xvfb :97 -screen 0 1600x1000x24 >/dev/null 2>&1 &
+    export DISPLAY=:97
+    sleep 1
+fi
+bash stubs/setup.sh "$root/tests/LibraryLoader.Tests/bin/Release/net48"
+mono "$runner" "$root/tests/LibLists.Tests/bin/Release/net48/LibLists.Tests.dll" \
+    "$root/tests/LibraryLoader.Tests/bin/Release/net48/LibraryLoader.Tests.dll" -noshadow -parallel none
