@@ -117,7 +117,7 @@ Partial Public Class LL
                 frm_DXDPADS.ShowDialog()
             End If
         ElseIf cbo_EcadTool.Text = "xDX Designer/xPCB Layout" Then
-            frm_XPEDITION.ShowDialog()
+            frm_XPEDITION2.ShowDialog()
         ElseIf cbo_EcadTool.Text = "CR-5000" Then
             frm_CR_5000.ShowDialog()
         ElseIf cbo_EcadTool.Text = "CR-8000" Then

@@ -125,16 +125,16 @@ L0:
         Loop
     End Sub
 
-    Private Sub lnkLbl_Profile_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkLbl_Profile_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkLbl_Profile.LinkClicked
         frm_Register.ShowDialog()
     End Sub
 
 
-    Private Sub FeedbackToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub FeedbackToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FeedbackToolStripMenuItem.Click
         Call Process.Start("https://ecadportal.example/ga/feedback.php")
     End Sub
 
-    Private Sub lnkLbl_Feedback_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkLbl_Feedback_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkLbl_Feedback.LinkClicked
         lnkLbl_Feedback.LinkVisited = True
         Dim webPrefix As String
         webPrefix = "0"
@@ -223,11 +223,11 @@ L0:
 
     End Function
 
-    Private Sub lnkLbl_OpenEPW_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub lnkLbl_OpenEPW_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkLbl_OpenEPW.LinkClicked
         Dim selectedFile As String = Nothing
         Dim fileName As String = Nothing
         OpenFileDialog1.InitialDirectory = txt_watchpath.Text
-        OpenFileDialog1.Filter = "ECAD Model Files|*.epw;LIB_* .zip;*-part*.zip;*-PCB-*.zip"
+        OpenFileDialog1.Filter = "ECAD Model Files|*.epw;LIB_*.zip;*-part*.zip;*-PCB-*.zip"
         OpenFileDialog1.FileName = Nothing
         If OpenFileDialog1.ShowDialog().ToString = "OK" Then
             selectedFile = OpenFileDialog1.FileName()
@@ -309,7 +309,7 @@ L0:
 
     End Sub
 
-    Private Sub LnkLbl_Updates_Click(sender As Object, e As EventArgs)
+    Private Sub LnkLbl_Updates_Click(sender As Object, e As EventArgs) Handles LnkLbl_Updates.Click
         LnkLbl_Updates.LinkVisited = True
         Call Process.Start("https://ecadportal.example/tools")
     End Sub
@@ -390,7 +390,7 @@ L0:
 
     End Sub
 
-    Private Sub LinkLabel3_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub LinkLabel3_MouseClick(sender As Object, e As MouseEventArgs) Handles LinkLabel3.MouseClick
         frm_SFP.ShowDialog()
     End Sub
 

@@ -54,7 +54,7 @@ Partial Class LL
         'cbo_EcadTool
         Me.cbo_EcadTool.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbo_EcadTool.FormattingEnabled = True
-        Me.cbo_EcadTool.Items.AddRange(New Object() {"3D Only", "Altium Designer", "CADSTAR", "CircuitStudio", "CR-5000", "CR-8000", "DesignSpark PCB", "DesignSpark PCB PRO", "DipTrace", "EAGLE", "EasyEDA", "Easy-PC", "KiCad EDA", "OrCAD Capture/Allegro", "PADS Logic/Layout", "Proteus", "Pulsonix", "Quadcept", "SOLIDWORKS PCB", "TARGET 3001!", "Ultiboard", "xDX Designer/PADS Layout (Netlist)", "xDX Designer/xPCB Layout", "Other"})
+        Me.cbo_EcadTool.Items.AddRange(New Object() {"3D Only", "Altium Designer", "Altium Designer X", "CADSTAR", "CircuitStudio", "CR-5000", "CR-8000", "DesignSpark PCB", "DesignSpark PCB PRO", "DipTrace", "EAGLE", "EasyEDA", "Easy-PC", "KiCad EDA", "OrCAD Capture/Allegro", "PADS Logic/Layout", "Proteus", "Pulsonix", "Quadcept", "SOLIDWORKS PCB", "TARGET 3001!", "Ultiboard", "xDX Designer/PADS Layout (Netlist)", "xDX Designer/xPCB Layout", "Other"})
         Me.cbo_EcadTool.Location = New System.Drawing.Point(286, 140)
         Me.cbo_EcadTool.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
         Me.cbo_EcadTool.Name = "cbo_EcadTool"

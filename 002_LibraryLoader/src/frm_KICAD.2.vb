@@ -68,6 +68,30 @@ Partial Public Class frm_KICAD
             End If
         End If
     End Sub
+    Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_OK.Click
+        If txt_libDir.Text = Nothing Then
+            clsTopMostMessageBox.Show("ObraTro - Library Loader", "Please complete all KiCad settings.", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Dim writerSettings As New XmlWriterSettings
+        writerSettings.Indent = True
+        Dim writer As XmlWriter = XmlWriter.Create(Application.UserAppDataPath & "\..\KICAD.xml", writerSettings)
+        writer.WriteComment("Library Loader Settings for KiCad")
+        writer.WriteStartElement("Settings")
+        writer.WriteStartElement("Directory")
+        writer.WriteString(txt_libDir.Text)
+        writer.WriteEndElement()
+        writer.WriteStartElement("ShowInstruction")
+        If Chk_ShowInstruction.Checked Then
+            writer.WriteString("1")
+        Else
+            writer.WriteString("0")
+        End If
+        writer.WriteEndElement()
+        writer.WriteEndDocument()
+        writer.Close()
+        Me.Close()
+    End Sub
     Private Function isprocessrunnning(ByVal name As String) As Boolean
         Dim processes() As Process
         processes = Process.GetProcesses
