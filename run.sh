@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 dotnet build 002_LibraryLoader/src/LibraryLoader.vbproj -c Release -v q -nologo
 out="$(pwd)/002_LibraryLoader/src/bin/Release/net48"
-bash stubs/setup.sh "$out"
+bash stubs/setup.sh "$out" "$HOME/.library-loader-stand-ins"
 if [ -z "$DISPLAY" ]; then
     Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
     export DISPLAY=:99

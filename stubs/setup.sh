@@ -1,10 +1,39 @@
 #!/bin/bash
 # Lays out the stand-ins a run of Library Loader needs on this machine (see README, "Stand-ins"):
 #   - the shell32 stand-in (libshell32stub.so) beside the program, for the <dllmap> in its .config;
-#   - Mono's registry: the Run key that Windows always has (UpdateXML opens it).
-# Usage: stubs/setup.sh <folder of Library Loader.exe>
+#   - Mono's registry: the Run key that Windows always has (UpdateXML opens it);
+#   - the parts portal stand-in: a CA that Mono trusts, a certificate for the portal's host names,
+#     the host names pointed at this machine, and portal.py started on port 443 (its pid in
+#     $state/portal.pid).
+# Usage: stubs/setup.sh <folder of Library Loader.exe> <state folder>
 set -e
 stubs="$(cd "$(dirname "$0")" && pwd)"
 out="$1"
+state="$2"
+mkdir -p "$state"
 gcc -shared -fPIC -O2 -o "$out/libshell32stub.so" "$stubs/shell32/shell32stub.c"
 csharp -e 'Microsoft.Win32.Registry.CurrentUser.CreateSubKey(@"Software\Microsoft\Windows\CurrentVersion\Run").Close();' >/dev/null
+
+# Parts portal: every host name the program uses, bare and with the web prefixes it knows.
+hosts=""
+for name in partsportal.example partsearch.example ecadportal.example parts-search.example; do
+    for prefix in "" rs. mouser.; do hosts="$hosts $prefix$name"; done
+done
+if [ ! -f "$state/server.pem" ]; then
+    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=Parts portal stand-in CA" \
+        -keyout "$state/ca.key" -out "$state/ca.crt" 2>/dev/null
+    openssl req -newkey rsa:2048 -nodes -subj "/CN=partsportal.example" \
+        -keyout "$state/server.key" -out "$state/server.csr" 2>/dev/null
+    printf 'subjectAltName=%s\n' "$(for h in $hosts; do printf 'DNS:%s,' "$h"; done | sed 's/,$//')" > "$state/san.ext"
+    openssl x509 -req -in "$state/server.csr" -CA "$state/ca.crt" -CAkey "$state/ca.key" -CAcreateserial \
+        -days 3650 -extfile "$state/san.ext" -out "$state/server.crt" 2>/dev/null
+    cat "$state/server.crt" "$state/server.key" > "$state/server.pem"
+fi
+cert-sync --quiet --user "$state/ca.crt" >/dev/null
+if ! grep -q "parts portal stand-in" /etc/hosts; then
+    echo "127.0.0.1$hosts # parts portal stand-in" >> /etc/hosts
+fi
+if [ -f "$state/portal.pid" ]; then kill "$(cat "$state/portal.pid")" 2>/dev/null || true; fi
+python3 "$stubs/portal/portal.py" --data "$state/portal" --cert "$state/server.pem" >"$state/portal.log" 2>&1 &
+echo $! > "$state/portal.pid"
+sleep 1
