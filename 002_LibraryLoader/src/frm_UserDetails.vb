@@ -48,12 +48,12 @@ Public Class frm_UserDetails
                 ' add new element
                 Dim newElem As XmlNode = xmlDoc.SelectSingleNode("/Settings")
                 newElem.ChildNodes(3).InnerText = userID
-                newElem.ChildNodes(4).InnerText = firstName
-                newElem.ChildNodes(5).InnerText = field3
-                newElem.ChildNodes(6).InnerText = txt_Email.Text
+                newElem.ChildNodes(5).InnerText = firstName
+                newElem.ChildNodes(6).InnerText = field3
+                newElem.ChildNodes(8).InnerText = txt_Email.Text
                 LL.lbl_Email.Text = "User Name: " & txt_Email.Text
-                newElem.ChildNodes(7).InnerText = txt_Password.Text
-                newElem.ChildNodes(8).InnerText = field4
+                newElem.ChildNodes(9).InnerText = txt_Password.Text
+                newElem.ChildNodes(10).InnerText = field4
                 Dim xmlWriter As New XmlTextWriter(Application.UserAppDataPath & "\..\LibraryLoader.xml", System.Text.Encoding.ASCII)
                 xmlWriter.Formatting = Formatting.Indented
                 xmlDoc.WriteContentTo(xmlWriter)
