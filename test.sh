@@ -15,4 +15,4 @@ if [ -z "$DISPLAY" ]; then
 fi
 bash stubs/setup.sh "$root/tests/LibraryLoader.Tests/bin/Release/net48" "$HOME/stand-ins"
 mono "$runner" "$root/tests/LibLists.Tests/bin/Release/net48/LibLists.Tests.dll" \
-    "$root/tests/LibraryLoader.Tests/bin/Release/net48/LibraryLoader.Tests.dll" -noshadow -parallel none
+    "$root/tests/LibraryLoader.Tests/bin/Release/net48/LibraryLoader.Tests.dll" -noshadow -noappdomain -parallel none

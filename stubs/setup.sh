@@ -33,7 +33,9 @@ cert-sync --quiet --user "$state/ca.crt" >/dev/null
 if ! grep -q "parts portal stand-in" /etc/hosts; then
     echo "127.0.0.1$hosts # parts portal stand-in" >> /etc/hosts
 fi
-if [ -f "$state/portal.pid" ]; then kill "$(cat "$state/portal.pid")" 2>/dev/null || true; fi
+# One portal on port 443 at a time: an earlier one (of a run or a test run) makes way.
+pkill -f "stubs/portal/portal.py" 2>/dev/null || true
+sleep 0.5
 python3 "$stubs/portal/portal.py" --data "$state/portal" --cert "$state/server.pem" >"$state/portal.log" 2>&1 &
 echo $! > "$state/portal.pid"
 sleep 1
