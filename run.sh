@@ -8,9 +8,9 @@ dotnet build 002_LibraryLoader/src/LibraryLoader.vbproj -c Release -v q -nologo
 out="$(pwd)/002_LibraryLoader/src/bin/Release/net48"
 bash stubs/setup.sh "$out" "$HOME/.library-loader-stand-ins"
 if [ -z "$DISPLAY" ]; then
-    Xvfb :99 -screen 0 1600x1000x24 >/dev/null 2>&1 &
-    export DISPLAY=:99
-    sleep 1
+    exec 3< <(Xvfb -displayfd 1 -screen 0 1600x1000x24 2>/dev/null)
+    read -r display <&3
+    export DISPLAY=":$display"
 fi
 export MONO_IOMAP=all
 exec mono "$out/Library Loader.exe" "$@"
