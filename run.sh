@@ -6,7 +6,9 @@ set -e
 cd "$(dirname "$0")"
 dotnet build 002_LibraryLoader/src/LibraryLoader.vbproj -c Release -v q -nologo
 out="$(pwd)/002_LibraryLoader/src/bin/Release/net48"
-bash stubs/setup.sh "$out" "$HOME/.library-loader-stand-ins"
+state="$HOME/.library-loader-stand-ins"
+bash stubs/setup.sh "$out" "$state"
+for tool in DSPCB DSPRO PULSONIX EASYPC; do export ${tool}_LIBRARIES="$state/cad/libraries/$tool"; done
 if [ -z "$DISPLAY" ]; then
     exec 3< <(Xvfb -displayfd 1 -screen 0 1600x1000x24 2>/dev/null)
     read -r display <&3

@@ -49,15 +49,26 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Opens a dialog as LL's Settings does and runs the given action on it, with its Load done.
+    ''' Shows a dialog as LL's Settings does, runs the action on it, then closes it if the action
+    ''' did not; returns the titles and texts of the message boxes and dialogs it opened.
     ''' </summary>
-    Sub WithDialog(Of T As {Form, New})(action As Action(Of T), Optional dialog As T = Nothing)
+    Function WithDialog(Of T As {Form, New})(action As Action(Of T), Optional dialog As T = Nothing) As List(Of String)
         If dialog Is Nothing Then dialog = New T()
         Using closer As New DialogCloser()
-            CallPrivate(dialog, "OnLoad", EventArgs.Empty)
+            dialog.Show()
             action(dialog)
+            If Not dialog.IsDisposed Then dialog.Close()
+            dialog.Dispose()
+            Return closer.Seen
         End Using
-        dialog.Dispose()
+    End Function
+
+    Function Find(Of T As Control)(form As Form, name As String) As T
+        Return DirectCast(form.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Sub Click(form As Form, button As String)
+        Find(Of Button)(form, button).PerformClick()
     End Sub
 
     Function NewZip(path As String, ParamArray entries() As String) As String

@@ -63,7 +63,7 @@ Public Class ProcessDownloadTests
     <Fact>
     Sub EAGLE_part_is_added_into_the_library_the_dialog_created()
         UseTool("EAGLE", "EAGLE.xml", "Directory", library, "ShowInstruction", "0")
-        WithDialog(Of frm_EAGLE)(Sub(f) CallPrivate(f, "btn_OK_Click", f, EventArgs.Empty))
+        WithDialog(Of frm_EAGLE)(Sub(f) Click(f, "btn_OK"))
         Dim part As String = "<?xml version=""1.0""?><eagle><drawing><library><packages><package name=""R0603""/></packages>" &
                              "<symbols><symbol name=""R""/></symbols><devicesets><deviceset name=""R1""/></devicesets></library></drawing></eagle>"
 
