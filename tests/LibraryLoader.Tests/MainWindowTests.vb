@@ -18,4 +18,63 @@ Public Class MainWindowTests
         Assert.Equal("Leeds", ReadSetting("LibraryLoader.xml", "town"))
     End Sub
 
+    Private Function RunValue() As Object
+        Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue(Application.ProductName)
+    End Function
+
+    <Fact>
+    Sub Auto_Start_writes_and_removes_the_Run_value_and_the_setting_follows()
+        WriteMainSettings()
+        Dim ll = MainWindow()
+        ll.SToolStripMenuItem.Checked = False
+
+        CallPrivate(ll, "SToolStripMenuItem_Click", ll, EventArgs.Empty)
+        Assert.Equal("""" & Application.ExecutablePath & """ /minimized", RunValue())
+        Assert.Equal("True", ReadSetting("LibraryLoader.xml", "AutoStart"))
+
+        CallPrivate(ll, "SToolStripMenuItem_Click", ll, EventArgs.Empty)
+        Assert.Null(RunValue())
+        Assert.Equal("False", ReadSetting("LibraryLoader.xml", "AutoStart"))
+    End Sub
+
+    <Fact>
+    Sub Installer_uninstall_removes_the_Run_value()
+        Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True).SetValue("Library Loader", "x")
+        Dim installer As New Library_Loader.OffLine.Installer.InstallerClass()
+        installer.Uninstall(New Hashtable())
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue("Library Loader"))
+        installer.Uninstall(New Hashtable())
+    End Sub
+
+    <Fact>
+    Sub Open_ECAD_Model_copies_into_the_downloads_folder_numbering_a_name_in_use()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ll-copy-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim source As String = Path.Combine(Path.GetTempPath(), "part.epw")
+        File.WriteAllText(source, "p=1")
+        Dim ll = MainWindow()
+
+        For i As Integer = 1 To 3
+            CallPrivate(ll, "CopyFile", source, Path.Combine(folder, "part.epw"), False, True)
+        Next
+
+        Assert.Equal({"part-1.epw", "part-2.epw", "part.epw"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal))
+        Directory.Delete(folder, True)
+    End Sub
+
+    <Fact>
+    Sub Search_for_Parts_choice_shows_the_saved_one_and_asks_when_none_is_picked()
+        WriteMainSettings("sfp", "2")
+        Dim seen = WithDialog(Of Library_Loader.frm_SFP)(Sub(f) Assert.Equal("RS Components", f.cbo_SFP.Text))
+        WriteMainSettings("sfp", "2")
+        Dim sfp As New Library_Loader.frm_SFP()
+        Using closer As New DialogCloser()
+            sfp.Show()
+            sfp.cbo_SFP.SelectedIndex = -1
+            Click(sfp, "btn_OK")
+            Assert.Equal({"ObraTro - Library Loader: Please select where you would like to Search for Parts before clicking OK."}, closer.Seen)
+        End Using
+        Assert.Equal("2", ReadSetting("LibraryLoader.xml", "sfp"))
+    End Sub
+
 End Class
