@@ -513,7 +513,10 @@ L0:
                         If library <> Nothing Then
                             ' Our layer names become the user's, each as a whole name.
                             Dim text As String = Regex.Replace(ReadEntry(entry), "(?<![\w-])(CompArea-Top|Silk-Top|Assembly-Top|Resist-Top|Top|Inner|Bottom)(?![\w-])",
-                                                               Function(m) If(ReadSetting(toolSettings, m.Value) = Nothing, m.Value, ReadSetting(toolSettings, m.Value)))
+                                                               Function(m)
+                                                                   Dim userName As String = ReadSetting(toolSettings, m.Value)
+                                                                   Return If(userName = Nothing, m.Value, userName)
+                                                               End Function)
                             File.AppendAllText(library, text)
                             rest.Remove(entry)
                         End If
@@ -580,8 +583,8 @@ L0:
             clipboardThread.Join()
         End If
 
-        txt_folderactivity.Invoke(Sub() txt_folderactivity.AppendText(partName & " loaded for " & tool & vbCrLf))
         txt_folderactivity.Invoke(Sub()
+                                      txt_folderactivity.AppendText(partName & " loaded for " & tool & vbCrLf)
                                       NotifyIcon1.BalloonTipTitle = partName
                                       NotifyIcon1.BalloonTipText = "Now available for " & tool & "."
                                       NotifyIcon1.ShowBalloonTip(100)
