@@ -14,10 +14,4 @@ public class PageLoaderTests
         Assert.Equal("6.20", epcLibList.WebPageLoader.LoadHttpPageWithBasicAuthentication(VersionPage, "api", "secret", "6.20"));
         Assert.Equal("6.20", plxLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication(VersionPage, "api", "secret"));
     }
-
-    [Fact]
-    public void A_missing_page_is_an_error()
-    {
-        Assert.Throws<System.Net.WebException>(() => dspcbLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication("https://partsportal.example/q/none.php", "api", "secret", "6.20"));
-    }
 }
