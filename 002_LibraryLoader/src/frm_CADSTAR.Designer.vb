@@ -121,6 +121,7 @@ Partial Class frm_CADSTAR
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(637, 130)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label7)
