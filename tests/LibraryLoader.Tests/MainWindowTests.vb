@@ -18,6 +18,34 @@ Public Class MainWindowTests
         Assert.Equal("Leeds", ReadSetting("LibraryLoader.xml", "town"))
     End Sub
 
+    <Fact>
+    Sub Close_hides_the_window_and_Exit_in_the_tray_menu_ends_the_message_loop()
+        Dim downloads As String = Path.Combine(Path.GetTempPath(), "ll-exit-" & Guid.NewGuid().ToString("N"))
+        WriteMainSettings("DownloadsFolder", downloads, "userID", "7", "emailAddress", "ann@example.com")
+        Dim ll = MainWindow()
+        ll.Show()
+        ll.Close()
+        Assert.False(ll.Visible Or ll.IsDisposed)
+        Dim stillRunning As Boolean = False
+        Dim watchdog As New Timer With {.Interval = 5000}
+        AddHandler watchdog.Tick, Sub()
+                                      stillRunning = True
+                                      Application.ExitThread()
+                                  End Sub
+        Dim click As New Timer With {.Interval = 100}
+        AddHandler click.Tick, Sub()
+                                   click.Stop()
+                                   ll.ExitToolStripMenuItem.PerformClick()
+                               End Sub
+        click.Start()
+        watchdog.Start()
+        Application.Run()
+        watchdog.Dispose()
+        ll.StopWatching()
+        Directory.Delete(downloads, True)
+        Assert.False(stillRunning)
+    End Sub
+
     Private Function RunValue() As Object
         Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue(Application.ProductName)
     End Function
