@@ -423,6 +423,10 @@ L0:
         End If
         Dim toolIds() As String = frm_Register.getSchPcbToolIds(ReadSetting("LibraryLoader.xml", "YourEcadTool"))
         epwPartID = partID
+        ' The watcher only hears of files created, so an earlier LIB_GET.zip must not be overwritten.
+        If File.Exists(Path.GetDirectoryName(fullPath) & "\LIB_GET.zip") Then
+            Kill(Path.GetDirectoryName(fullPath) & "\LIB_GET.zip")
+        End If
         GetLibZip("https://" & host & "/ga/model.php?st=" & toolIds(0) & "&lt=" & toolIds(1) & "&partID=", partID, ReadSetting("LibraryLoader.xml", "emailAddress"), ReadSetting("LibraryLoader.xml", "password"), Path.GetDirectoryName(fullPath), webPrefix, epwMAN, epwMPN, epwPNA, Mid(Application.ProductVersion, 1, 4))
     End Sub
 
@@ -575,7 +579,7 @@ L0:
             IsZipFileReady(fullPath, dest3D)
         End If
         If toolFolder = "TARGET" Then
-            stpFile = Directory.EnumerateFiles(dest3D).FirstOrDefault(Function(f) f.EndsWith(".stp", StringComparison.OrdinalIgnoreCase) Or f.EndsWith(".step", StringComparison.OrdinalIgnoreCase))
+            stpFile = If(has3D, Directory.EnumerateFiles(dest3D).FirstOrDefault(Function(f) f.EndsWith(".stp", StringComparison.OrdinalIgnoreCase) Or f.EndsWith(".step", StringComparison.OrdinalIgnoreCase)), Nothing)
             ' The clipboard needs a single-threaded apartment.
             Dim clipboardThread As New Threading.Thread(AddressOf MyAsyncTask)
             clipboardThread.SetApartmentState(Threading.ApartmentState.STA)

@@ -165,18 +165,31 @@ Public Class PortalTests
     End Sub
 
     <Fact>
-    Sub An_epw_download_is_read_deleted_and_its_model_fetched()
+    Sub Each_epw_download_in_turn_is_fetched_loaded_and_reported()
         Register(FilledRegistration("ann" & Guid.NewGuid().ToString("N").Substring(0, 6)))
+        File.Delete(SettingsFile("KICAD.xml"))
         Dim folder As String = Path.Combine(Path.GetTempPath(), "ll-epw-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        File.WriteAllText(Path.Combine(folder, "NE555DR.epw"), "p=1001" & vbCrLf & "w=0" & vbCrLf & "mna=TI" & vbCrLf & "mpn=NE555DR" & vbCrLf)
-
-        ll.processdownload("NE555DR.epw", Path.Combine(folder, "NE555DR.epw"))
-
-        Assert.False(File.Exists(Path.Combine(folder, "NE555DR.epw")))
-        Using archive = System.IO.Compression.ZipFile.OpenRead(Path.Combine(folder, "LIB_GET.zip"))
-            Assert.Contains(archive.Entries, Function(e) e.FullName = "NE555DR/3D/SOIC8.stp")
+        Dim exports As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "stand-ins", "portal", "exports.log")
+        Dim reported = Function() If(File.Exists(exports), File.ReadLines(exports), New String() {}).Count(Function(l) l.Contains("""uid"": """ & ReadSetting("LibraryLoader.xml", "userID") & """"))
+        ll.txt_watchpath.Text = folder
+        ll.StartWatching()
+        Using closer As New DialogCloser()
+            For n As Integer = 1 To 2
+                File.WriteAllText(Path.Combine(folder, n & ".epw"), "p=1001" & vbCrLf & "w=0" & vbCrLf & "mna=TI" & vbCrLf & "mpn=NE555DR" & vbCrLf)
+                Dim deadline As Date = Now.AddSeconds(15)
+                Do While reported() < n AndAlso Now < deadline
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(50)
+                Loop
+            Next
+            Assert.Empty(closer.Seen)
         End Using
+        ll.StopWatching()
+
+        Assert.Equal(2, reported())
+        Assert.False(File.Exists(Path.Combine(folder, "2.epw")))
+        Assert.True(File.Exists(Path.Combine(folder, "NE555DR", "SOIC8.stp")))
+        Assert.Contains("NE555DR loaded for KiCad EDA", ll.txt_folderactivity.Text)
         Directory.Delete(folder, True)
     End Sub
 

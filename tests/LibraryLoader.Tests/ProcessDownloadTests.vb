@@ -78,7 +78,7 @@ Public Class ProcessDownloadTests
     End Sub
 
     <Fact>
-    Sub TARGET_part_goes_to_the_clipboard_with_its_category_and_STEP_file()
+    Sub TARGET_part_goes_to_the_clipboard_with_its_category_and_any_STEP_file()
         UseTool("TARGET 3001!", "TARGET.xml", "Category", "Resistors", "Sub-Category", "SMD", "Component_Type_Id", "12")
         Drop("LIB_R1.zip", "R1/TARGET/R1.cxf", "[Component]" & vbCrLf & "Name=R1", "R1/3D/R0603.stp", "ISO-10303-21;")
 
@@ -88,6 +88,9 @@ Public Class ProcessDownloadTests
         Assert.Equal(stp, ll.stpFile)
         Assert.True(File.Exists(stp))
         Assert.Equal("$CF_TARGET_CXF" & vbCrLf & "STEP=" & stp & vbCrLf & "[Component]" & vbCrLf & "Name=R1", Clipboard.GetText())
+
+        Assert.Empty(Drop("LIB_R2.zip", "R2/TARGET/R2.cxf", "[Component]" & vbCrLf & "Name=R2"))
+        Assert.Equal("$CF_TARGET_CXF" & vbCrLf & "[Component]" & vbCrLf & "Name=R2", Clipboard.GetText())
     End Sub
 
     <Fact>
