@@ -369,10 +369,11 @@ L0:
             Exit Sub
         End If
         Try
-            ' Wait until the browser has finished writing the file.
-            Do While File.Exists(fullPath) AndAlso IsFileInUse(fullPath)
+            ' Wait until the browser has finished writing the file. Mono registers a writer's
+            ' sharing mode just after the file appears, so the first look comes after a pause.
+            Do
                 Threading.Thread.Sleep(250)
-            Loop
+            Loop While File.Exists(fullPath) AndAlso IsFileInUse(fullPath)
             If Not File.Exists(fullPath) Then
                 Exit Sub
             End If
