@@ -28,7 +28,7 @@ done
 cp "$stubs/cad/idle-tool.sh" "$sdd/Programs/powerlogic"
 cp "$stubs/cad/idle-tool.sh" "$sdd/Programs/powerpcb"
 cp "$stubs/cad/idle-tool.sh" "$cad/Pulsonix/Program/Pulsonix"
-cp "$stubs/cad/TarV20.sh" "$cad/TARGET/TarV20"
+cp "$stubs/cad/TarV20.py" "$cad/TARGET/TarV20"
 cp "$stubs/cad/target-categories.txt" "$cad/TARGET/categories.txt"
 for lib in Common Passives Connectors; do touch "$cad/PADS/Libraries/$lib.pt9"; done
 for ini in powerlogic powerpcb; do
