@@ -9,7 +9,7 @@ runner="$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.cons
 export HOME="$(mktemp -d)" MONO_IOMAP=all
 trap 'kill $xvfb 2>/dev/null; pkill -f "$HOME/stand-ins/"; rm -rf "$HOME"' EXIT
 if [ -z "$DISPLAY" ]; then
-    exec 3< <(Xvfb -displayfd 1 -screen 0 1600x1000x24 2>/dev/null)
+    exec 3< <(Xvfb -displayfd 1 -noreset -screen 0 1600x1000x24 2>/dev/null)
     xvfb=$!
     read -r display <&3
     export DISPLAY=":$display"
