@@ -424,11 +424,12 @@ L0:
         End If
         Dim toolIds() As String = frm_Register.getSchPcbToolIds(ReadSetting("LibraryLoader.xml", "YourEcadTool"))
         epwPartID = partID
+        Dim downloads As String = Path.GetDirectoryName(fullPath)
         ' The watcher only hears of files created, so an earlier LIB_GET.zip must not be overwritten.
-        If File.Exists(Path.GetDirectoryName(fullPath) & "\LIB_GET.zip") Then
-            Kill(Path.GetDirectoryName(fullPath) & "\LIB_GET.zip")
+        If File.Exists(downloads & "\LIB_GET.zip") Then
+            Kill(downloads & "\LIB_GET.zip")
         End If
-        GetLibZip("https://" & host & "/ga/model.php?st=" & toolIds(0) & "&lt=" & toolIds(1) & "&partID=", partID, ReadSetting("LibraryLoader.xml", "emailAddress"), ReadSetting("LibraryLoader.xml", "password"), Path.GetDirectoryName(fullPath), webPrefix, epwMAN, epwMPN, epwPNA, Mid(Application.ProductVersion, 1, 4))
+        GetLibZip("https://" & host & "/ga/model.php?st=" & toolIds(0) & "&lt=" & toolIds(1) & "&partID=", partID, ReadSetting("LibraryLoader.xml", "emailAddress"), ReadSetting("LibraryLoader.xml", "password"), downloads, webPrefix, epwMAN, epwMPN, epwPNA, Mid(Application.ProductVersion, 1, 4))
     End Sub
 
     Private Sub processZip(fileName As String, fullPath As String)
@@ -446,11 +447,7 @@ L0:
                 If entry.FullName.EndsWith(".epw", StringComparison.OrdinalIgnoreCase) Then
                     ' A part wizard package: its .epw files go to the watched folder, which hands
                     ' each one back here.
-                    Dim epwFileName As String = Path.Combine(downloads, Mid(entry.FullName, InStrRev(entry.FullName, "/") + 1))
-                    If File.Exists(epwFileName) AndAlso IsFileReadOnly(epwFileName) Then
-                        ChangeAtt(epwFileName)
-                    End If
-                    entry.ExtractToFile(epwFileName, True)
+                    ExtractEntry(entry, downloads)
                 ElseIf parts.Length = 3 AndAlso parts(2) <> "" Then
                     If parts(1) = "3D" Then
                         has3D = True
@@ -505,6 +502,7 @@ L0:
                 Case "CR-5000", "CR-8000"
                     PlaceEntries(entries, "|.smb|", ReadSetting(toolSettings, "LibraryPath"), rest, Nothing)
                     dest3D = PlaceEntries(rest.ToList, "|.stp|.step|", ReadSetting(toolSettings, "AccurateShapePartPath"), rest, partFolder)
+                    Dim layerNames = {"CompArea-Top", "Silk-Top", "Assembly-Top", "Resist-Top", "Top", "Inner", "Bottom"}.ToDictionary(Function(n) n, Function(n) ReadSetting(toolSettings, n))
                     For Each entry As ZipArchiveEntry In rest.ToList
                         Dim library As String = Nothing
                         Select Case Path.GetExtension(entry.Name)
@@ -518,10 +516,7 @@ L0:
                         If library <> Nothing Then
                             ' Our layer names become the user's, each as a whole name.
                             Dim text As String = Regex.Replace(ReadEntry(entry), "(?<![\w-])(CompArea-Top|Silk-Top|Assembly-Top|Resist-Top|Top|Inner|Bottom)(?![\w-])",
-                                                               Function(m)
-                                                                   Dim userName As String = ReadSetting(toolSettings, m.Value)
-                                                                   Return If(userName = Nothing, m.Value, userName)
-                                                               End Function)
+                                                               Function(m) If(layerNames(m.Value) = Nothing, m.Value, layerNames(m.Value)))
                             File.AppendAllText(library, text)
                             rest.Remove(entry)
                         End If
