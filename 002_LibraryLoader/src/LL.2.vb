@@ -164,8 +164,6 @@ Partial Public Class LL
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' The tray icon is disposed before exiting so it does not linger in the notification area.
         NotifyIcon1.Dispose()
-        ' Mono raises Closing for Application.Exit too, and Form1_Closing would cancel it.
-        RemoveHandler Me.Closing, AddressOf Form1_Closing
         Application.Exit()
     End Sub
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click

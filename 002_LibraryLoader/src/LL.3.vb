@@ -50,6 +50,8 @@ Partial Public Class LL
     End Sub
 
     Private Sub LL_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono raises Closing for Application.Exit too, and Form1_Closing cancels it; let it go.
+        If e.CloseReason = CloseReason.ApplicationExitCall Then e.Cancel = False
         NotifyIcon1.BalloonTipTitle = "Library Loader is still running..."
         NotifyIcon1.BalloonTipText = "Downloaded parts will be made available for your ECAD tool."
         NotifyIcon1.ShowBalloonTip(100)

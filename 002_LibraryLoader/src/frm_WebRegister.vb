@@ -11,7 +11,8 @@ Public Class frm_WebRegister
 
     Private Sub frm_WebRegister_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing the dialog without registering quits the whole application.
-        If DialogResult = System.Windows.Forms.DialogResult.Cancel Then
+        ' Mono leaves DialogResult at None here, and raises FormClosing again for Application.Exit.
+        If DialogResult <> System.Windows.Forms.DialogResult.OK AndAlso e.CloseReason <> CloseReason.ApplicationExitCall Then
             Call LL.NotifyIcon1.Dispose()
             Call Application.Exit()
         End If

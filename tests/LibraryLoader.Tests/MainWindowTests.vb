@@ -18,12 +18,23 @@ Public Class MainWindowTests
         Assert.Equal("Leeds", ReadSetting("LibraryLoader.xml", "town"))
     End Sub
 
-    <Fact>
-    Sub Close_hides_the_window_and_Exit_in_the_tray_menu_ends_the_message_loop()
-        Dim downloads As String = Path.Combine(Path.GetTempPath(), "ll-exit-" & Guid.NewGuid().ToString("N"))
+    Private downloads As String
+
+    ''' <summary>
+    ''' The main window of a registered user, shown as the program shows it, watching a folder of
+    ''' its own.
+    ''' </summary>
+    Private Function ShownMainWindow() As Library_Loader.LL
+        downloads = Path.Combine(Path.GetTempPath(), "ll-exit-" & Guid.NewGuid().ToString("N"))
         WriteMainSettings("DownloadsFolder", downloads, "userID", "7", "emailAddress", "ann@example.com")
         Dim ll = MainWindow()
         ll.Show()
+        Return ll
+    End Function
+
+    <Fact>
+    Sub Close_hides_the_window_and_Exit_in_the_tray_menu_ends_the_message_loop()
+        Dim ll = ShownMainWindow()
         ll.Close()
         Assert.False(ll.Visible Or ll.IsDisposed)
         Dim stillRunning As Boolean = False
@@ -44,6 +55,25 @@ Public Class MainWindowTests
         ll.StopWatching()
         Directory.Delete(downloads, True)
         Assert.False(stillRunning)
+    End Sub
+
+    <Fact>
+    Sub Closing_Account_Registration_without_registering_closes_the_main_window()
+        Dim ll = ShownMainWindow()
+        Dim register As New Library_Loader.frm_WebRegister()
+        Dim close As New Timer With {.Interval = 100}
+        AddHandler close.Tick, Sub()
+                                   close.Stop()
+                                   register.Close()
+                               End Sub
+        close.Start()
+        register.ShowDialog()
+        close.Dispose()
+        Dim closed As Boolean = ll.IsDisposed
+        ll.StopWatching()
+        ll.Dispose()
+        Directory.Delete(downloads, True)
+        Assert.True(closed)
     End Sub
 
     Private Function RunValue() As Object
