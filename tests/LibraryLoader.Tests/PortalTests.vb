@@ -170,7 +170,8 @@ Public Class PortalTests
         File.Delete(SettingsFile("KICAD.xml"))
         Dim folder As String = Path.Combine(Path.GetTempPath(), "ll-epw-" & Guid.NewGuid().ToString("N"))
         Dim exports As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "stand-ins", "portal", "exports.log")
-        Dim reported = Function() If(File.Exists(exports), File.ReadLines(exports), New String() {}).Count(Function(l) l.Contains("""uid"": """ & ReadSetting("LibraryLoader.xml", "userID") & """"))
+        Dim uid As String = """uid"": """ & ReadSetting("LibraryLoader.xml", "userID") & """"
+        Dim reported = Function() If(File.Exists(exports), File.ReadLines(exports), New String() {}).Count(Function(l) l.Contains(uid))
         ll.txt_watchpath.Text = folder
         ll.StartWatching()
         Using closer As New DialogCloser()
