@@ -70,7 +70,7 @@ Partial Public Class frm_AD
         Else
             Dim xmlSettings As New XmlWriterSettings()
             ' Indenting puts whitespace between elements, which the load loop depends on.
-            ' ReadInnerXml already moves to the next node, so without that whitespace the
+            ' ReadElementContentAsString already moves to the next node, so without that whitespace the
             ' following element would be skipped.
             xmlSettings.Indent = True
             ' UserAppDataPath ends in a product version folder, so the "\..\" keeps the file in
@@ -101,7 +101,7 @@ Partial Public Class frm_AD
             While (xtr.Read())
                 If xtr.NodeType = XmlNodeType.Element Then
                     If xtr.Name = "Directory" Then
-                        txt_libDir.Text = xtr.ReadInnerXml.ToString()
+                        txt_libDir.Text = xtr.ReadElementContentAsString.ToString()
                     ElseIf xtr.Name = "ShowInstruction" Then
                         If xtr.ReadInnerXml.ToString = "1" Then
                             Chk_ShowInstruction.Checked = True

@@ -69,14 +69,14 @@ Public Class frm_CADENCE
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf (xml_read.Name = "Version") Then
-                        tmp_version = xml_read.ReadInnerXml.ToString
+                        tmp_version = xml_read.ReadElementContentAsString.ToString
                     Else
                         If (xml_read.Name = "padpath") Then
-                            txt_pad.Text = xml_read.ReadInnerXml.ToString
+                            txt_pad.Text = xml_read.ReadElementContentAsString.ToString
                         ElseIf (xml_read.Name = "psmpath") Then
-                            txt_psm.Text = xml_read.ReadInnerXml.ToString
+                            txt_psm.Text = xml_read.ReadElementContentAsString.ToString
                         ElseIf (xml_read.Name = "steppath") Then
-                            txt_stp.Text = xml_read.ReadInnerXml.ToString
+                            txt_stp.Text = xml_read.ReadElementContentAsString.ToString
                         End If
                     End If
                 End If

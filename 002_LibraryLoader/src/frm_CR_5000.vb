@@ -30,7 +30,7 @@ Public Class frm_CR_5000
         End If
 
         Dim writersettings As New System.Xml.XmlWriterSettings
-        ' Indentation must stay on. The loader calls ReadInnerXml, which leaves the reader on the
+        ' Indentation must stay on. The loader calls ReadElementContentAsString, which leaves the reader on the
         ' next node, and then Read moves one further. With whitespace between elements, only that
         ' whitespace is skipped; without it, every other setting would be missed.
         writersettings.Indent = True
@@ -115,15 +115,15 @@ Public Class frm_CR_5000
             While settingFile.Read
                 If settingFile.NodeType = Xml.XmlNodeType.Element Then
                     If settingFile.Name = "LibraryPath" Then
-                        txt_symLib.Text = settingFile.ReadInnerXml.ToString
+                        txt_symLib.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "PartLibrary" Then
-                        txt_prtLib.Text = settingFile.ReadInnerXml.ToString
+                        txt_prtLib.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "PackageLibrary" Then
-                        txt_pkgLib.Text = settingFile.ReadInnerXml.ToString
+                        txt_pkgLib.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "FootprintLibrary" Then
-                        txt_ftpLib.Text = settingFile.ReadInnerXml.ToString
+                        txt_ftpLib.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "AccurateShapePartPath" Then
-                        txt_model3D.Text = settingFile.ReadInnerXml.ToString
+                        txt_model3D.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "ShowInstruction" Then
                         If settingFile.ReadInnerXml.ToString = "1" Then
                             Chk_ShowInstruction.Checked = True
@@ -131,19 +131,19 @@ Public Class frm_CR_5000
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf settingFile.Name = "Top" Then
-                        txt_YNT.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNT.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "Inner" Then
-                        txt_YNI.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNI.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "Bottom" Then
-                        txt_YNB.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNB.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "CompArea-Top" Then
-                        txt_YNCT.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNCT.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "Silk-Top" Then
-                        txt_YNST.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNST.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "Assembly-Top" Then
-                        txt_YNAT.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNAT.Text = settingFile.ReadElementContentAsString.ToString
                     ElseIf settingFile.Name = "Resist-Top" Then
-                        txt_YNRT.Text = settingFile.ReadInnerXml.ToString
+                        txt_YNRT.Text = settingFile.ReadElementContentAsString.ToString
                     End If
                 End If
             End While

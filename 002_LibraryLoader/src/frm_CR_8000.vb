@@ -115,16 +115,16 @@ Public Class frm_CR_8000
                 If (xlr1.NodeType = XmlNodeType.Element) Then
                     If xlr1.Name = "LibraryPath" Then
                         ' Option Compare Text makes these name tests case-insensitive.
-                        ' ReadInnerXml moves the reader past the element before the next Read.
-                        txt_symLib.Text = xlr1.ReadInnerXml.ToString
+                        ' ReadElementContentAsString moves the reader past the element before the next Read.
+                        txt_symLib.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "PartLibrary" Then
-                        txt_prtLib.Text = xlr1.ReadInnerXml.ToString
+                        txt_prtLib.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "PackageLibrary" Then
-                        txt_pkgLib.Text = xlr1.ReadInnerXml.ToString
+                        txt_pkgLib.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "FootprintLibrary" Then
-                        txt_ftpLib.Text = xlr1.ReadInnerXml.ToString
+                        txt_ftpLib.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "AccurateShapePartPath" Then
-                        txt_model3D.Text = xlr1.ReadInnerXml.ToString
+                        txt_model3D.Text = xlr1.ReadElementContentAsString.ToString
 
                     ElseIf xlr1.Name = "ShowInstruction" Then
                         If xlr1.ReadInnerXml.ToString = "1" Then
@@ -134,19 +134,19 @@ Public Class frm_CR_8000
                         End If
 
                     ElseIf xlr1.Name = "Top" Then
-                        txt_YNT.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNT.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "Inner" Then
-                        txt_YNI.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNI.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "Bottom" Then
-                        txt_YNB.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNB.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "CompArea-Top" Then
-                        txt_YNCT.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNCT.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "Silk-Top" Then
-                        txt_YNST.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNST.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "Assembly-Top" Then
-                        txt_YNAT.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNAT.Text = xlr1.ReadElementContentAsString.ToString
                     ElseIf xlr1.Name = "Resist-Top" Then
-                        txt_YNRT.Text = xlr1.ReadInnerXml.ToString
+                        txt_YNRT.Text = xlr1.ReadElementContentAsString.ToString
                     End If
                 End If
             Loop

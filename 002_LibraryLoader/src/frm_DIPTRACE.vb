@@ -73,7 +73,7 @@ Public Class frm_DIPTRACE
 
                         '3d models folder
                         ElseIf xmlreader.Name = "models3d" Then
-                            txt_3D.Text = xmlreader.ReadInnerXml().ToString
+                            txt_3D.Text = xmlreader.ReadElementContentAsString().ToString
                         End If
 
                 End Select

@@ -36,20 +36,20 @@ Public Class frm_DS
             While reader.Read
                 If reader.NodeType = XmlNodeType.Element Then
                     If reader.Name = "Schematic" Then
-                        ' ReadInnerXml moves the reader past this element, so the next Read
+                        ' ReadElementContentAsString moves the reader past this element, so the next Read
                         ' continues with the following node.
-                        PathtoLib = reader.ReadInnerXml.ToString
+                        PathtoLib = reader.ReadElementContentAsString.ToString
                         ' A saved name selects only if it matches an item already in the list, so
                         ' the lists must be filled before the file is read.
                         cbo_SymLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "PCB" Then
-                        PathtoLib = reader.ReadInnerXml.ToString
+                        PathtoLib = reader.ReadElementContentAsString.ToString
                         cbo_PcbLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "Components" Then
-                        PathtoLib = reader.ReadInnerXml.ToString
+                        PathtoLib = reader.ReadElementContentAsString.ToString
                         cbo_PrtLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "SuppressOverwrite" Then
-                        Dim TempString As String = reader.ReadInnerXml.ToString
+                        Dim TempString As String = reader.ReadElementContentAsString.ToString
                         ' Any value other than "1" leaves the box unchecked.
                         If TempString = "1" Then
                             chk_SuppressOverwrite.Checked = True

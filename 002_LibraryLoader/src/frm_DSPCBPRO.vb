@@ -59,11 +59,11 @@ Public Class frm_DSPCBPRO
             Do While (x.Read())
                 If x.NodeType = XmlNodeType.Element Then
                     If x.Name = "Schematic" Then
-                        cbo_SymLib.SelectedItem = x.ReadInnerXml.ToString
+                        cbo_SymLib.SelectedItem = x.ReadElementContentAsString.ToString
                     ElseIf x.Name = "PCB" Then
-                        cbo_PcbLib.SelectedItem = x.ReadInnerXml.ToString()
+                        cbo_PcbLib.SelectedItem = x.ReadElementContentAsString.ToString()
                     ElseIf x.Name = "Components" Then
-                        cbo_PrtLib.SelectedItem = x.ReadInnerXml.ToString()
+                        cbo_PrtLib.SelectedItem = x.ReadElementContentAsString.ToString()
                     End If
                 End If
             Loop

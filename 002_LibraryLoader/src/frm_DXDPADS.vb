@@ -210,9 +210,9 @@ Public Class frm_DXDPADS
                 If xmlrxDX.NodeType = XmlNodeType.Element Then
 
                     If (xmlrxDX.Name = "Symbols") Then
-                        ' ReadInnerXml moves past the element, so the next Read continues after
+                        ' ReadElementContentAsString moves past the element, so the next Read continues after
                         ' it.
-                        txt_symDir.Text = xmlrxDX.ReadInnerXml().ToString
+                        txt_symDir.Text = xmlrxDX.ReadElementContentAsString().ToString
                     ElseIf (xmlrxDX.Name = "DataBook") Then
                         If (xmlrxDX.ReadInnerXml().ToString = "1") Then
                             chk_DXDB.Checked = True
@@ -220,9 +220,9 @@ Public Class frm_DXDPADS
                             chk_DXDB.Checked = False
                         End If
                     ElseIf (xmlrxDX.Name = "Decals") Then
-                        cbo_PcbLib.SelectedItem = xmlrxDX.ReadInnerXml().ToString
+                        cbo_PcbLib.SelectedItem = xmlrxDX.ReadElementContentAsString().ToString
                     ElseIf (xmlrxDX.Name = "Parts") Then
-                        cbo_PrtLib.SelectedItem = xmlrxDX.ReadInnerXml().ToString
+                        cbo_PrtLib.SelectedItem = xmlrxDX.ReadElementContentAsString().ToString
                     End If
 
                 End If

@@ -138,7 +138,7 @@ Public Class frm_EAGLE
             End If
             Dim writersettings As New XmlWriterSettings
             ' Indenting puts whitespace nodes between elements. frm_EAGLE_Load relies on this,
-            ' because ReadInnerXml leaves its reader on the next node and the loop's Read then
+            ' because ReadElementContentAsString leaves its reader on the next node and the loop's Read then
             ' steps past it.
             writersettings.Indent = True
             ' UserAppDataPath ends in a per-version folder, so "\.." puts the file one level up.
@@ -180,7 +180,7 @@ Public Class frm_EAGLE
             While (readertts.Read())
                 If (readertts.NodeType = XmlNodeType.Element) Then
                     If (readertts.Name = "Directory") Then
-                        txt_libDir.Text = readertts.ReadInnerXml().ToString()
+                        txt_libDir.Text = readertts.ReadElementContentAsString().ToString()
                     ElseIf (readertts.Name = "ShowInstruction") Then
                         If (readertts.ReadInnerXml().ToString() = "1") Then
                             Chk_ShowInstruction.Checked = True

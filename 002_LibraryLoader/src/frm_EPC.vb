@@ -55,11 +55,11 @@ Public Class frm_EPC
                     ' Option Compare Text makes these name checks, and the FEM test on close,
                     ' case-insensitive.
                     If rdr_Custom.Name = "Schematic" Then
-                        cbo_SymLib.SelectedItem = rdr_Custom.ReadInnerXml.ToString
+                        cbo_SymLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
                     ElseIf rdr_Custom.Name = "PCB" Then
-                        cbo_PcbLib.SelectedItem = rdr_Custom.ReadInnerXml.ToString
+                        cbo_PcbLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
                     ElseIf rdr_Custom.Name = "Components" Then
-                        cbo_PrtLib.SelectedItem = rdr_Custom.ReadInnerXml.ToString
+                        cbo_PrtLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
                     End If
                 End If
             Loop

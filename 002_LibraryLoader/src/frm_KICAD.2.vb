@@ -13,7 +13,7 @@ Partial Public Class frm_KICAD
             Do While (xmlFile.Read())
                 If xmlFile.NodeType = XmlNodeType.Element Then
                     If xmlFile.Name = "Directory" Then
-                        txt_libDir.Text = xmlFile.ReadInnerXml.ToString
+                        txt_libDir.Text = xmlFile.ReadElementContentAsString.ToString
                     ElseIf xmlFile.Name = "ShowInstruction" Then
                         If xmlFile.ReadInnerXml.ToString = "1" Then
                             Chk_ShowInstruction.Checked = True

@@ -125,11 +125,11 @@ Public Class frm_PADS
             While (xmlSructure.Read())
                 If xmlSructure.NodeType = XmlNodeType.Element Then
                     If xmlSructure.Name = "Logic" Then
-                        cbo_SymLib.SelectedItem = xmlSructure.ReadInnerXml().ToString()
+                        cbo_SymLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
                     ElseIf xmlSructure.Name = "Decals" Then
-                        cbo_PcbLib.SelectedItem = xmlSructure.ReadInnerXml().ToString()
+                        cbo_PcbLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
                     ElseIf xmlSructure.Name = "Parts" Then
-                        cbo_PrtLib.SelectedItem = xmlSructure.ReadInnerXml().ToString()
+                        cbo_PrtLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
                     ElseIf xmlSructure.Name = "SuppressOverwrite" Then
                         ' "1" is the only value that means checked, matching what Button2_Click
                         ' writes.

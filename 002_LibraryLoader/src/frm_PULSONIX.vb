@@ -40,13 +40,13 @@ Public Class frm_PULSONIX
             While (reader11.Read())
                 If reader11.NodeType = XmlNodeType.Element Then
                     If reader11.Name = "Schematic" Then
-                        Sch = reader11.ReadInnerXml.ToString
+                        Sch = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "PCB" Then
-                        Pcb = reader11.ReadInnerXml.ToString
+                        Pcb = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "Components" Then
-                        Comp = reader11.ReadInnerXml.ToString
+                        Comp = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "Version" Then
-                        Ver = reader11.ReadInnerXml.ToString
+                        Ver = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "ShowInstruction" Then
                         ' Any value other than "1" unchecks the box.
                         If reader11.ReadInnerXml.ToString = "1" Then
@@ -55,7 +55,7 @@ Public Class frm_PULSONIX
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf reader11.Name = "StepDirectory" Then
-                        Step_Path = reader11.ReadInnerXml.ToString
+                        Step_Path = reader11.ReadElementContentAsString.ToString
                     End If
                 End If
             End While
@@ -242,11 +242,11 @@ loaderror2:
             While (reader11.Read())
                 If reader11.NodeType = XmlNodeType.Element Then
                     If reader11.Name = "Schematic" Then
-                        Sch = reader11.ReadInnerXml.ToString
+                        Sch = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "PCB" Then
-                        Pcb = reader11.ReadInnerXml.ToString
+                        Pcb = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "Components" Then
-                        Comp = reader11.ReadInnerXml.ToString
+                        Comp = reader11.ReadElementContentAsString.ToString
                     ElseIf reader11.Name = "ShowInstruction" Then
                         If reader11.ReadInnerXml.ToString = "1" Then
                             Chk_ShowInstruction.Checked = True
@@ -254,7 +254,7 @@ loaderror2:
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf reader11.Name = "StepDirectory" Then
-                        cbo_STEP.SelectedItem = reader11.ReadInnerXml.ToString
+                        cbo_STEP.SelectedItem = reader11.ReadElementContentAsString.ToString
                     End If
                 End If
             End While

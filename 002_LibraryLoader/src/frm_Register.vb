@@ -98,16 +98,16 @@ Public Class frm_Register
                 Select Case reader.NodeType
                     Case XmlNodeType.Element
                         If reader.Name = "toolDialog" Then
-                            Dim toolDialog As String = reader.ReadInnerXml.ToString
+                            Dim toolDialog As String = reader.ReadElementContentAsString.ToString
                         End If
                         If reader.Name = "DownloadsFolder" Then
-                            Dim watchFolder As String = reader.ReadInnerXml.ToString
+                            Dim watchFolder As String = reader.ReadElementContentAsString.ToString
                         End If
                         If reader.Name = "YourEcadTool" Then
-                            ecadTool = reader.ReadInnerXml.ToString
+                            ecadTool = reader.ReadElementContentAsString.ToString
                         End If
                         If reader.Name = "userID" Then
-                            userID = reader.ReadInnerXml.ToString
+                            userID = reader.ReadElementContentAsString.ToString
                         End If
                 End Select
             End While
@@ -498,46 +498,46 @@ ConnectionError:
             Select Case reader.NodeType
                 Case XmlNodeType.Element
                     If reader.Name = "userID" Then
-                        userID = reader.ReadInnerXml.ToString
+                        userID = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "title" Then
-                        title = reader.ReadInnerXml.ToString
+                        title = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "firstName" Then
-                        firstName = reader.ReadInnerXml.ToString
+                        firstName = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "lastName" Then
-                        lastName = reader.ReadInnerXml.ToString
+                        lastName = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "jobRole" Then
-                        jobRole = reader.ReadInnerXml.ToString
+                        jobRole = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "emailAddress" Then
-                        emailAddress = reader.ReadInnerXml.ToString
+                        emailAddress = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "password" Then
-                        password = reader.ReadInnerXml.ToString
+                        password = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "publicAlias" Then
-                        publicAlias = reader.ReadInnerXml.ToString
+                        publicAlias = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "YourEcadTool" Then
-                        ecadTool = reader.ReadInnerXml.ToString
+                        ecadTool = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "webPrefix" Then
-                        WSP = reader.ReadInnerXml.ToString
+                        WSP = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "country" Then
-                        country = reader.ReadInnerXml.ToString
+                        country = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "company" Then
-                        company = reader.ReadInnerXml.ToString
+                        company = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "state" Then
-                        state = reader.ReadInnerXml.ToString
+                        state = reader.ReadElementContentAsString.ToString
                     End If
                     If reader.Name = "town" Then
-                        town = reader.ReadInnerXml.ToString
+                        town = reader.ReadElementContentAsString.ToString
                     End If
             End Select
         End While

@@ -83,7 +83,7 @@ Public Class frm_TARGET
                         If Rdr2.Name = "Category" Then
 
 
-                            sCat = Rdr2.ReadInnerXml.ToString
+                            sCat = Rdr2.ReadElementContentAsString.ToString
 
                             If cbo_Cat.Items.Count > 0 Then
                                 cbo_Cat.SelectedText = sCat
@@ -97,7 +97,7 @@ Public Class frm_TARGET
 
                         ElseIf Rdr2.Name = "Sub-Category" Then
 
-                            sSCat = Rdr2.ReadInnerXml.ToString
+                            sSCat = Rdr2.ReadElementContentAsString.ToString
 
                             If cbo_SubCat.Items.Count > 0 Then
 
@@ -116,7 +116,7 @@ Public Class frm_TARGET
 
                         ElseIf Rdr2.Name = "Component_Type_Id" Then
 
-                            sCTID = Rdr2.ReadInnerXml.ToString
+                            sCTID = Rdr2.ReadElementContentAsString.ToString
 
                             If cbo_CTID.Items.Count > 0 Then
                                 cbo_CTID.SelectedText = sCTID

@@ -30,7 +30,7 @@ Public Class frm_XPEDITION2
                 If reader.NodeType = XmlNodeType.Element Then
                     ' Option Compare Text makes these name checks case-insensitive.
                     If reader.Name = "CentralLibrary" Then
-                        txt_centralLib.Text = reader.ReadInnerXml.ToString()
+                        txt_centralLib.Text = reader.ReadElementContentAsString.ToString()
                         ' This keeps the path up to and including the last backslash, so folder
                         ' names are appended directly. For example, C:\Libs\Central.lmc gives
                         ' C:\Libs\ and then C:\Libs\SymbolLibs.
@@ -54,16 +54,16 @@ Public Class frm_XPEDITION2
                             cbo_Prt.Items.Add(Path.GetFileNameWithoutExtension(foundFile))
                         Next
                     ElseIf reader.Name = "bin" Then
-                        txt_bin.Text = reader.ReadInnerXml.ToString()
+                        txt_bin.Text = reader.ReadElementContentAsString.ToString()
                     ElseIf reader.Name = "SymbolsPartition" Then
                         ' Setting Text selects the matching listed item, which OK requires. This
                         ' works only because CentralLibrary is written before the partitions, so
                         ' the lists are already filled.
-                        cbo_Sym.Text = reader.ReadInnerXml.ToString()
+                        cbo_Sym.Text = reader.ReadElementContentAsString.ToString()
                     ElseIf reader.Name = "CellsPartition" Then
-                        cbo_Cel.Text = reader.ReadInnerXml.ToString()
+                        cbo_Cel.Text = reader.ReadElementContentAsString.ToString()
                     ElseIf reader.Name = "PartsPartition" Then
-                        cbo_Prt.Text = reader.ReadInnerXml.ToString()
+                        cbo_Prt.Text = reader.ReadElementContentAsString.ToString()
                     ElseIf reader.Name = "Databook" Then
                         ' Only "1" checks the box; any other value, including empty, unchecks it.
                         If reader.ReadInnerXml.ToString = "1" Then
@@ -130,7 +130,7 @@ Public Class frm_XPEDITION2
         ' Write file using XmlWriter
         Dim config As New XmlWriterSettings
         ' Indenting puts a whitespace node after each element. The Load loop's Read after each
-        ' ReadInnerXml then steps over that node, not over the next element.
+        ' ReadElementContentAsString then steps over that node, not over the next element.
         config.Indent = True    'Indent output
 
         Dim writer As XmlWriter

@@ -8,7 +8,7 @@ Public Class ProcessDownloadTests
     Implements IDisposable
 
     ReadOnly downloads As String = Path.Combine(Path.GetTempPath(), "ll-downloads-" & Guid.NewGuid().ToString("N"))
-    ReadOnly library As String = Path.Combine(Path.GetTempPath(), "ll-library-" & Guid.NewGuid().ToString("N"))
+    ReadOnly library As String = Path.Combine(Path.GetTempPath(), "ll-library-R&D-" & Guid.NewGuid().ToString("N"))
     ReadOnly ll As LL = MainWindow()
 
     Const KicadLib As String = "EESchema-LIBRARY Version 2.4" & vbLf & "#encoding utf-8" & vbLf & "DEF R1 R 0 0 N Y 1 F N" & vbLf & "F0 ""R"" 0 0 50 H V C CNN" & vbLf & "ENDDEF" & vbLf & "#End Library" & vbLf

@@ -8,7 +8,7 @@ Imports Library_Loader
 Public Class SettingsDialogTests
 
     ReadOnly ll As LL = MainWindow()
-    ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "ll-settings-" & Guid.NewGuid().ToString("N"))
+    ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "ll-settings-R&D-" & Guid.NewGuid().ToString("N"))
     ReadOnly cad As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "stand-ins", "cad")
 
     Public Sub New()
