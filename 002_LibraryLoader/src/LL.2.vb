@@ -173,7 +173,7 @@ Partial Public Class LL
 
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Closing only hides the window, so the app keeps running in the tray; only the Exit menu
-        ' item ends it.
+        ' item, or Windows' logoff or shutdown, ends it (LL_FormClosing).
         e.Cancel = True
         Me.Hide()
     End Sub
@@ -238,73 +238,73 @@ Partial Public Class LL
         If File.Exists(Application.UserAppDataPath & "\..\LibraryLoader.xml") Then
             Dim mXmlReader As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\LibraryLoader.xml") With {.XmlResolver = Nothing}
 
-            ' ReadInnerXml leaves the reader just past the element's end tag, and the loop's next
+            ' ReadElementContentAsString leaves the reader just past the element's end tag, and the loop's next
             ' Read then steps over one more node. That node is whitespace only because the writer
             ' below indents its output.
             While mXmlReader.Read
                 If (mXmlReader.NodeType = XmlNodeType.Element) Then
                     If mXmlReader.Name = "userID" Then
-                        userid = mXmlReader.ReadInnerXml.ToString
+                        userid = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "title" Then
-                        title = mXmlReader.ReadInnerXml.ToString
+                        title = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "firstName" Then
-                        firstname = mXmlReader.ReadInnerXml.ToString
+                        firstname = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "lastName" Then
-                        lastname = mXmlReader.ReadInnerXml.ToString
+                        lastname = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "jobRole" Then
-                        jobrole = mXmlReader.ReadInnerXml.ToString
+                        jobrole = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "emailAddress" Then
-                        emailAddress = mXmlReader.ReadInnerXml.ToString
+                        emailAddress = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "password" Then
-                        password = mXmlReader.ReadInnerXml.ToString
+                        password = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "publicAlias" Then
-                        publicalias = mXmlReader.ReadInnerXml.ToString
+                        publicalias = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "toolDialog" Then
-                        toolDialog = mXmlReader.ReadInnerXml.ToString
+                        toolDialog = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "webPrefix" Then
-                        webPrefix = mXmlReader.ReadInnerXml.ToString
+                        webPrefix = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "country" Then
-                        SamacCountry = mXmlReader.ReadInnerXml.ToString
+                        SamacCountry = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "company" Then
-                        company = mXmlReader.ReadInnerXml.ToString
+                        company = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "fem" Then
-                        fem = mXmlReader.ReadInnerXml.ToString
+                        fem = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "sfp" Then
-                        sfp = mXmlReader.ReadInnerXml.ToString
+                        sfp = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "state" Then
-                        state = mXmlReader.ReadInnerXml.ToString
+                        state = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                     If mXmlReader.Name = "town" Then
-                        town = mXmlReader.ReadInnerXml.ToString
+                        town = mXmlReader.ReadElementContentAsString.ToString
                     End If
 
                 End If
@@ -314,7 +314,7 @@ Partial Public Class LL
         Dim oSettings As XmlWriterSettings
         oSettings = New XmlWriterSettings
         ' Keep indentation on. The reader above relies on the whitespace between elements, so that
-        ' ReadInnerXml followed by Read never skips a sibling element.
+        ' ReadElementContentAsString followed by Read never skips a sibling element.
         oSettings.Indent = True
         Dim oXmlTW As XmlWriter
         ' This truncates the settings file, so it must come after the reader is closed. Closing

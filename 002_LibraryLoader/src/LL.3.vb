@@ -50,8 +50,9 @@ Partial Public Class LL
     End Sub
 
     Private Sub LL_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Mono raises Closing for Application.Exit too, and Form1_Closing cancels it; let it go.
-        If e.CloseReason = CloseReason.ApplicationExitCall Then e.Cancel = False
+        ' Form1_Closing cancels every close (Mono raises Closing for Application.Exit too); let
+        ' Exit, and Windows at logoff or shutdown, close the window.
+        If e.CloseReason = CloseReason.ApplicationExitCall Or e.CloseReason = CloseReason.WindowsShutDown Then e.Cancel = False
         NotifyIcon1.BalloonTipTitle = "Library Loader is still running..."
         NotifyIcon1.BalloonTipText = "Downloaded parts will be made available for your ECAD tool."
         NotifyIcon1.ShowBalloonTip(100)
@@ -92,7 +93,7 @@ Partial Public Class LL
             ' exactly.
             If Trim(FullFile) = "Error: This part ID is not released" Or FullFile = "Error: Data entry for this part ID is not yet complete." Then
                 clsTopMostMessageBox.Show("Find Alternate, Build or Request", "This part is almost ready. You have 3 options:" & vbCrLf & vbCrLf & "1. Find Alternate" & vbCrLf & "2. Online Build" & vbCrLf & "3. Request we build it for FREE!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                If webPrefix = Nothing Then
+                If webPrefix = Nothing Or webPrefix = "0" Then
                     Process.Start("https://ecadportal.example/entry_u.php?mna=" & HttpUtility.UrlEncode(epwMAN, System.Text.Encoding.UTF8) & "&mpn=" & HttpUtility.UrlEncode(epwMPN, System.Text.Encoding.UTF8) & "&pna=" & HttpUtility.UrlEncode(epwPNA, System.Text.Encoding.UTF8))
                 Else
                     Process.Start("https://" & webPrefix & ".ecadportal.example/entry_u.php?mna=" & HttpUtility.UrlEncode(epwMAN, System.Text.Encoding.UTF8) & "&mpn=" & HttpUtility.UrlEncode(epwMPN, System.Text.Encoding.UTF8) & "&pna=" & HttpUtility.UrlEncode(epwPNA, System.Text.Encoding.UTF8))
@@ -148,7 +149,7 @@ L0:
                 If xmlreader.NodeType = XmlNodeType.Element Then
                     Select Case xmlreader.Name
                         Case "webPrefix"
-                            webPrefix = xmlreader.ReadInnerXml.ToString
+                            webPrefix = xmlreader.ReadElementContentAsString.ToString
                     End Select
                 End If
             Loop
@@ -173,8 +174,9 @@ L0:
 
             Dim startInfo = Process.Start(FILENAME)
             ' Refresh is needed because MainWindowTitle is cached. The loop spins on the UI thread
-            ' until the title matches exactly.
-            Do While startInfo.MainWindowTitle <> "DesignSpark PCB"
+            ' until the title starts with the name (it may go on with a version or file name), or
+            ' the program has ended.
+            Do While InStr(startInfo.MainWindowTitle, "DesignSpark PCB") <> 1 And Not startInfo.HasExited
                 startInfo.Refresh()
             Loop
 
@@ -188,7 +190,7 @@ L0:
         If Not isprocessrunning("Pulsonix") Then
 
             startInfo = Process.Start(FILENAME)
-            Do While startInfo.MainWindowTitle <> "Pulsonix"
+            Do While InStr(startInfo.MainWindowTitle, "Pulsonix") <> 1 And Not startInfo.HasExited
                 startInfo.Refresh()
             Loop
 
@@ -332,15 +334,15 @@ L0:
             Do While (xmlreader.Read())
                 If xmlreader.NodeType = XmlNodeType.Element Then
                     If xmlreader.Name = "userID" Then
-                        ' ReadInnerXml moves past the element, and the last occurrence in the file
+                        ' ReadElementContentAsString moves past the element, and the last occurrence in the file
                         ' wins.
-                        userID = xmlreader.ReadInnerXml.ToString
+                        userID = xmlreader.ReadElementContentAsString.ToString
                     End If
                     If xmlreader.Name = "webPrefix" Then
-                        webPrefix = xmlreader.ReadInnerXml.ToString
+                        webPrefix = xmlreader.ReadElementContentAsString.ToString
                     End If
                     If xmlreader.Name = "sfp" Then
-                        SavedSFP = xmlreader.ReadInnerXml.ToString
+                        SavedSFP = xmlreader.ReadElementContentAsString.ToString
                     End If
                 End If
             Loop
@@ -359,7 +361,7 @@ L0:
                     If xmlreader.NodeType = XmlNodeType.Element Then
                         Select Case xmlreader.Name
                             Case "webPrefix"
-                                webPrefix = xmlreader.ReadInnerXml.ToString
+                                webPrefix = xmlreader.ReadElementContentAsString.ToString
                         End Select
                     End If
                 Loop

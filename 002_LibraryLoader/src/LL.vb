@@ -106,9 +106,9 @@ Partial Public Class LL
             Do While (ReadingLL.Read())
                 If ReadingLL.NodeType = XmlNodeType.Element Then
                     If ReadingLL.Name = "DownloadsFolder" Then
-                        downloadsFolder = ReadingLL.ReadInnerXml.ToString()
+                        downloadsFolder = ReadingLL.ReadElementContentAsString.ToString()
                     ElseIf ReadingLL.Name = "YourEcadTool" Then
-                        cbo_EcadTool.SelectedItem = ReadingLL.ReadInnerXml.ToString()
+                        cbo_EcadTool.SelectedItem = ReadingLL.ReadElementContentAsString.ToString()
                     ElseIf ReadingLL.Name = "AutoStart" Then
                         For Each itm In ContextMenuStrip1.Items
                             If itm.ToString = "Auto Start" Then
@@ -123,9 +123,9 @@ Partial Public Class LL
                             End If
                         Next
                     ElseIf ReadingLL.Name = "userID" Then
-                        saUserName = ReadingLL.ReadInnerXml.ToString()
+                        saUserName = ReadingLL.ReadElementContentAsString.ToString()
                     ElseIf ReadingLL.Name = "emailAddress" Then
-                        saEmailAddress = ReadingLL.ReadInnerXml.ToString()
+                        saEmailAddress = ReadingLL.ReadElementContentAsString.ToString()
                         If saEmailAddress <> "" Then
                             lbl_Email.Text = "User Name: " + saEmailAddress
                             UserName = False
@@ -155,6 +155,7 @@ Partial Public Class LL
                 ' area.
                 NotifyIcon1.Dispose()
                 Application.Exit()
+                Exit Sub
             End If
         End If
 
@@ -193,10 +194,11 @@ Partial Public Class LL
                 Using archive As ZipArchive = ZipFile.OpenRead(zipPath)
                     For Each entry As ZipArchiveEntry In archive.Entries
                         If entry.FullName.EndsWith(".epw", StringComparison.OrdinalIgnoreCase) Then
-                            ' Zip entry names use "/" as the separator. Taking the text after the
-                            ' last one flattens the path, e.g. "lib/part.epw" becomes "part.epw".
-                            ' With no slash, InStrRev gives 0 and the whole name is kept.
-                            Dim iLow As Integer = InStrRev(entry.FullName, "/")
+                            ' Zip entry names use "/" as the separator, or "\" when made on Windows.
+                            ' Taking the text after the last one flattens the path, e.g.
+                            ' "lib/part.epw" becomes "part.epw", so the file stays in the downloads
+                            ' folder. With no separator, InStrRev gives 0 and the whole name is kept.
+                            Dim iLow As Integer = InStrRev(Replace(entry.FullName, "\", "/"), "/")
                             Dim FileEPW As String = Mid(entry.FullName, iLow + 1)
                             epwFileName = Path.Combine(downloadsFolder, FileEPW)
                             If File.Exists(epwFileName) And IsFileReadOnly(epwFileName) Then
@@ -210,10 +212,10 @@ Partial Public Class LL
                 ' called.
                 StartWatching()
 
-                Dim strFile() As String
+                Dim strFile() As String = {}
                 ' If the archive holds several .epw entries, only the last one extracted is read
-                ' here.
-                strFile = System.IO.File.ReadAllLines(epwFileName)
+                ' here; with none, WSP stays "0".
+                If epwFileName <> Nothing Then strFile = System.IO.File.ReadAllLines(epwFileName)
                 Dim sLen As Integer
                 Dim x As Integer
                 sLen = UBound(strFile, 1)
@@ -226,7 +228,7 @@ Partial Public Class LL
                     End If
                 Next
                 ' The extracted .epw is only needed for its "w=" value and is deleted once read.
-                Kill(epwFileName)
+                If epwFileName <> Nothing Then Kill(epwFileName)
 
                 Dim ReadingLL1 As New XmlDocument
                 ReadingLL1.XmlResolver = Nothing
@@ -637,7 +639,7 @@ L0:
             Dim reader As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & settingsFile) With {.XmlResolver = Nothing}
             Do While reader.Read()
                 If reader.NodeType = XmlNodeType.Element AndAlso reader.Name = name Then
-                    value = reader.ReadInnerXml.ToString
+                    value = reader.ReadElementContentAsString.ToString
                 End If
             Loop
             reader.Close()

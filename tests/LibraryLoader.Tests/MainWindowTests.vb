@@ -2,7 +2,7 @@ Public Class MainWindowTests
 
     <Fact>
     Sub UpdateXML_keeps_the_fields_it_does_not_edit()
-        WriteMainSettings("userID", "42", "emailAddress", "ann@example.com", "webPrefix", "rs", "fem", "No", "town", "Leeds")
+        WriteMainSettings("userID", "42", "emailAddress", "ann@example.com", "webPrefix", "rs", "fem", "No", "town", "Stoke & Trent")
         Dim ll = MainWindow()
         ll.txt_watchpath.Text = "/tmp/dl"
         ll.cbo_EcadTool.SelectedItem = "EAGLE"
@@ -15,7 +15,7 @@ Public Class MainWindowTests
         Assert.Equal("ann@example.com", ReadSetting("LibraryLoader.xml", "emailAddress"))
         Assert.Equal("rs", ReadSetting("LibraryLoader.xml", "webPrefix"))
         Assert.Equal("No", ReadSetting("LibraryLoader.xml", "fem"))
-        Assert.Equal("Leeds", ReadSetting("LibraryLoader.xml", "town"))
+        Assert.Equal("Stoke & Trent", ReadSetting("LibraryLoader.xml", "town"))
     End Sub
 
     Private downloads As String
@@ -74,6 +74,48 @@ Public Class MainWindowTests
         ll.Dispose()
         Directory.Delete(downloads, True)
         Assert.True(closed)
+    End Sub
+
+    ''' <summary>
+    ''' First start (no user ID) with a part zip in the downloads folder, the window shown as the
+    ''' program shows it; returns the web prefix that Load hands to Register. The dialogs are closed
+    ''' with a user ID saved, as after registering, so that closing Register doesn't quit.
+    ''' </summary>
+    Private Function FirstStartWebPrefix(ParamArray entries() As String) As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "ll-first-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        NewZip(Path.Combine(folder, "x-pcb-part-libraries.zip"), entries)
+        WriteMainSettings("DownloadsFolder", folder)
+        MainWindow()
+        Dim webPrefix As String = Nothing
+        Dim close As New Timer With {.Interval = 100}
+        AddHandler close.Tick, Sub()
+                                   For Each form As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+                                       If TypeOf form Is Library_Loader.frm_Register Then
+                                           webPrefix = DirectCast(form, Library_Loader.frm_Register).WSP
+                                           WriteMainSettings("DownloadsFolder", folder, "userID", "7")
+                                       End If
+                                       form.DialogResult = DialogResult.OK
+                                   Next
+                               End Sub
+        close.Start()
+        Dim first As New Library_Loader.LL()
+        Try
+            first.Show()
+        Finally
+            close.Dispose()
+            first.StopWatching()
+            first.Dispose()
+        End Try
+        Assert.Equal({"x-pcb-part-libraries.zip"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)))
+        Directory.Delete(folder, True)
+        Return webPrefix
+    End Function
+
+    <Fact>
+    Sub First_start_takes_the_web_prefix_from_the_epw_in_the_newest_part_zip()
+        Assert.Equal("uk", FirstStartWebPrefix("wizard\R1.epw", "p=1" & vbCrLf & "w=uk"))
+        Assert.Equal("0", FirstStartWebPrefix("R1/KICAD/R1.lib", "EESchema-LIBRARY"))
     End Sub
 
     Private Function RunValue() As Object
