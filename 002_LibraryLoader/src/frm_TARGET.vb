@@ -29,13 +29,16 @@ Public Class frm_TARGET
         Dim TARGET As String
         Dim TARGET32 As String
         Dim AOD = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001file\Shell\open\command\", False)
+        If AOD Is Nothing Then
+            MessageBox.Show("T3001file\Shell\open\command does not exist", "ObraTro - Library Loader", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
 
         TARGET = AOD.GetValue("")
 
         ' Drops the last five characters of the registry open command to get the program path. For
         ' example, a command ending in a space plus "%1" in quotes loses exactly those five
-        ' characters. This runs before On Error Resume Next, so a missing registry key raises an
-        ' error out of Load.
+        ' characters.
         TARGET32 = Mid(TARGET, 1, Len(TARGET) - 5)
 
         If (isprocessrunnning("TarV") = False) Then
@@ -50,9 +53,9 @@ Public Class frm_TARGET
         If Result = (MsgBoxResult.Yes) Then
 
             System.Diagnostics.Process.Start("https://server.ibfriedrich.com/wiki/ibfwikien/index.php?title=Obratro")
-            ' Close does not end this method, so the clipboard request and file reading below
-            ' still run.
+            ' Close does not end this method, so it returns here; the clipboard is left alone.
             Me.Close()
+            Exit Sub
 
         End If
 
@@ -195,6 +198,9 @@ Public Class frm_TARGET
     Private Sub cbo_Cat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbo_Cat.SelectedIndexChanged
 
         If CATS IsNot Nothing Then
+            ' A category chosen with the keyboard raises no Click, which would clear these.
+            cbo_SubCat.Items.Clear()
+            cbo_CTID.Items.Clear()
 
             Dim i As Integer
             Dim x As Integer
@@ -202,9 +208,9 @@ Public Class frm_TARGET
 
             For i = 0 To UBound(CATS)
 
-                ' InStr matches anywhere in the line, so "$CAT Res" also matches a line "$CAT
-                ' Resistors".
-                If InStr(CATS(i), "$CAT " & cbo_Cat.SelectedItem) <> 0 Then
+                ' The name is taken as cbo_Cat_Click takes it, so "Res" does not match a line
+                ' "$CAT Resistors".
+                If InStr(CATS(i), "$CAT ") <> 0 And Trim(Mid(CATS(i), 6)) = cbo_Cat.SelectedItem Then
 
                     Do
                         If InStr(CATS(i), "$SUB ") <> 0 Then
@@ -220,7 +226,7 @@ Public Class frm_TARGET
                         End If
 
                         i += 1
-                    Loop While (InStr(CATS(i), "$CAT ") = 0) And Not (i = UBound(CATS))
+                    Loop While i <= UBound(CATS) AndAlso InStr(CATS(i), "$CAT ") = 0
                 End If
             Next i
         End If
