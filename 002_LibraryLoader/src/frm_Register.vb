@@ -214,7 +214,7 @@ Public Class frm_Register
             Dim message As String = reader.ReadToEnd()
             If Trim(message) = "Error: This part ID is not released" Or message = "Error: Data entry for this part ID is not yet complete." Then
                 clsTopMostMessageBox.Show("Find Alternate, Build or Request", "This part is almost ready. You have 3 options:" & vbCrLf & vbCrLf & "1. Find Alternate" & vbCrLf & "2. Online Build" & vbCrLf & "3. Request we build it for FREE!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                If webPrefix = Nothing Then
+                If webPrefix = Nothing Or webPrefix = "0" Then
                     Process.Start("http://www.partsearch.example/partRequest.html?partID=" & partID)
                 Else
                     Process.Start("http://" & webPrefix & ".partsearch.example/partRequest.html?partID=" & partID)
@@ -225,7 +225,7 @@ Public Class frm_Register
         End If
         Exit Sub
 PartIDProblem:
-        If webPrefix = Nothing Then
+        If webPrefix = Nothing Or webPrefix = "0" Then
             Process.Start("https://partsearch.example/entry_u.php?mna=" & HttpUtility.UrlEncode(epwMAN) & "&mpn=" & HttpUtility.UrlEncode(epwMPN) & "&pna=" & HttpUtility.UrlEncode(epwPNA))
         Else
             Process.Start("https://" & webPrefix & ".partsearch.example/entry_u.php?mna=" & HttpUtility.UrlEncode(epwMAN) & "&mpn=" & HttpUtility.UrlEncode(epwMPN) & "&pna=" & HttpUtility.UrlEncode(epwPNA))
@@ -436,7 +436,8 @@ ConnectionError:
             End If
             hwresponse.Close()
         Catch e As Exception
-            responseData = "An error occurred: " & e.Message
+            ' The callers read the reply as place lines, so the error is not returned as one.
+            Console.WriteLine("An error occurred: " & e.Message)
         End Try
         Return responseData
     End Function
