@@ -113,6 +113,7 @@ Public Class frm_PADS
                 varEndFile = True
             End If
         Loop Until varEndFile = True Or sLine Is Nothing
+        objReader.Close()
 
 
         ' The parent of UserAppDataPath has no version folder, so the settings are shared across

@@ -124,7 +124,8 @@ Public Class frm_UserDetails
             responseString = POST(url, Data)
             Return responseString
         Catch ex As Exception
-            Return Nothing
+            ' The caller shows any reply that is not "Success: ", so the cause is shown.
+            Return ex.Message
         End Try
     End Function
 
