@@ -28,8 +28,8 @@ namespace plxLibList
                 // Keeps only the last path segment; searching back from Length - 2 skips a
                 // trailing backslash. For "C:\Libs\Parts" this gives "Parts", for "C:\Libs\Parts\"
                 // it gives "Parts\". With no backslash, LastIndexOf returns -1 and the whole name
-                // is kept.
-                outlist = outlist + "/" + lib.Substring(lib.LastIndexOf(@"\", lib.Length - 2) + 1);
+                // is kept. A one-character name is searched from 0, not from -1.
+                outlist = outlist + "/" + lib.Substring(lib.LastIndexOf(@"\", Math.Max(lib.Length - 2, 0)) + 1);
                 lib = PLX.GetNextLibraryName(libType);
             }
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(PLX);

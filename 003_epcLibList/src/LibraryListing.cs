@@ -23,7 +23,7 @@ namespace epcLibList
                 // Keeps only the text after the last backslash, searching from the second-to-last
                 // character so a trailing backslash is skipped. Each name is prefixed with "/", so
                 // the list starts with one extra separator.
-                libs = libs + "/" + libnam.Substring(libnam.LastIndexOf("\\",(libnam.Length - 2))+1);
+                libs = libs + "/" + libnam.Substring(libnam.LastIndexOf("\\", Math.Max(libnam.Length - 2, 0))+1);
                 
                 libnam = EpcApplication.GetNextLibraryName(libType);
             }

@@ -20,7 +20,7 @@ namespace dsproLibList
             while (tmp != "")
             {
                 // Take the part after the last backslash, skipping a trailing one.
-                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\", tmp.Length - 2) + 1);
+                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\", Math.Max(tmp.Length - 2, 0)) + 1);
                 tmp = Application.GetNextLibraryName(libType);
             }
 

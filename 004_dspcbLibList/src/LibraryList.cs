@@ -27,7 +27,7 @@ namespace dspcbLibList
                 // Take the part after the last backslash; the search starts one character before
                 // the end, so a trailing backslash is skipped. "C:\Libs\a.lib" gives "a.lib"; a
                 // name without backslash stays whole.
-                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\",tmp.Length-2)+1);
+                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\",Math.Max(tmp.Length-2, 0))+1);
                 tmp = Application.GetNextLibraryName(libType);
             };
 
