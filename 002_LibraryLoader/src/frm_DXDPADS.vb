@@ -108,12 +108,7 @@ Public Class frm_DXDPADS
         Dim tmppath As String
 
         ' Get the path and variable for xDX
-        Dim command As RegistryKey = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False)
-        If command Is Nothing Then
-            MessageBox.Show("PowerPCB.Design\shell\open\command does not exist", "ObraTro - Library Loader", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        End If
-        a = command.GetValue("")
+        a = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False).GetValue("")
         ' Drops the last five characters of the registered open command. The rest is the path that
         ' is started below.
         a = Mid(a, 1, Len(a) - 5)

@@ -29,16 +29,15 @@ Public Class frm_TARGET
         Dim TARGET As String
         Dim TARGET32 As String
         Dim AOD = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001file\Shell\open\command\", False)
-        If AOD Is Nothing Then
-            MessageBox.Show("T3001file\Shell\open\command does not exist", "ObraTro - Library Loader", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
-        End If
+        ' LL's Settings opens this dialog when either file type is registered.
+        If AOD Is Nothing Then AOD = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001_auto_file\shell\open\command\", False)
 
         TARGET = AOD.GetValue("")
 
         ' Drops the last five characters of the registry open command to get the program path. For
         ' example, a command ending in a space plus "%1" in quotes loses exactly those five
-        ' characters.
+        ' characters. This runs before On Error Resume Next, so a missing registry key raises an
+        ' error out of Load.
         TARGET32 = Mid(TARGET, 1, Len(TARGET) - 5)
 
         If (isprocessrunnning("TarV") = False) Then

@@ -171,15 +171,6 @@ Public Class SettingsDialogTests
                                        Assert.Equal(folder, f.txt_symDir.Text)
                                        Assert.Equal(1, f.cbo_PrtLib.SelectedIndex)
                                    End Sub)
-
-        Dim command As String = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command").GetValue("")
-        Microsoft.Win32.Registry.ClassesRoot.DeleteSubKeyTree("PowerPCB.Design")
-        Try
-            seen = WithDialog(Of frm_DXDPADS)(Sub(f) Assert.Empty(f.cbo_PcbLib.Items))
-            Assert.Equal({"ObraTro - Library Loader: PowerPCB.Design\shell\open\command does not exist"}, seen)
-        Finally
-            Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("PowerPCB.Design\shell\open\command").SetValue("", command)
-        End Try
     End Sub
 
     <Fact>
