@@ -194,17 +194,11 @@ Partial Public Class LL
                 Using archive As ZipArchive = ZipFile.OpenRead(zipPath)
                     For Each entry As ZipArchiveEntry In archive.Entries
                         If entry.FullName.EndsWith(".epw", StringComparison.OrdinalIgnoreCase) Then
-                            ' Zip entry names use "/" as the separator, or "\" when made on Windows.
-                            ' Taking the text after the last one flattens the path, e.g.
-                            ' "lib/part.epw" becomes "part.epw", so the file stays in the downloads
-                            ' folder. With no separator, InStrRev gives 0 and the whole name is kept.
-                            Dim iLow As Integer = InStrRev(Replace(entry.FullName, "\", "/"), "/")
-                            Dim FileEPW As String = Mid(entry.FullName, iLow + 1)
-                            epwFileName = Path.Combine(downloadsFolder, FileEPW)
-                            If File.Exists(epwFileName) And IsFileReadOnly(epwFileName) Then
-                                ChangeAtt(epwFileName)
-                            End If
-                            entry.ExtractToFile(Path.Combine(downloadsFolder, FileEPW), True)
+                            ' entry.Name is the text after the last "/" or "\", so the path is
+                            ' flattened ("lib/part.epw" becomes "part.epw") and the file stays in the
+                            ' downloads folder, as processZip extracts a wizard's .epw files.
+                            epwFileName = Path.Combine(downloadsFolder, entry.Name)
+                            ExtractEntry(entry, downloadsFolder)
                         End If
                     Next
                 End Using
