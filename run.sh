@@ -4,8 +4,8 @@
 # (for example /minimized).
 set -e
 cd "$(dirname "$0")"
-dotnet build 002_LibraryLoader/src/LibraryLoader.vbproj -c Release -v q -nologo
-out="$(pwd)/002_LibraryLoader/src/bin/Release/net48"
+dotnet build LibraryLoader/LibraryLoader.vbproj -c Release -v q -nologo
+out="$(pwd)/LibraryLoader/bin/Release/net48"
 state="$HOME/.library-loader-stand-ins"
 bash stubs/setup.sh "$out" "$state"
 for tool in DSPCB DSPRO PULSONIX EASYPC; do export ${tool}_LIBRARIES="$state/cad/libraries/$tool"; done
