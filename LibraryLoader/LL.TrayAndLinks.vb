@@ -12,9 +12,6 @@ Imports System.Security.Cryptography
 Partial Public Class LL
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-#End Region
-
 
     Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
         Call Process.Start("https://ecadportal.example/ga/downloads.php")
