@@ -36,15 +36,15 @@ Public Class frm_DSPCBPRO
         cbo_PrtLib.Items.Clear()
         ' The "/"-separated names fill the combo boxes: index 1 is components, 2 is PCB and 3 is
         ' schematic, so "A/B/C" gives three items.
-        DSPLibrary = Split(dsproLibList.Class1.getlib(1), "/")
+        DSPLibrary = Split(dsproLibList.LibraryList.getlib(1), "/")
         cbo_PrtLib.Items.AddRange(DSPLibrary)
 
         cbo_PcbLib.Items.Clear()
-        DSPLibrary = Split(dsproLibList.Class1.getlib(2), "/")
+        DSPLibrary = Split(dsproLibList.LibraryList.getlib(2), "/")
         cbo_PcbLib.Items.AddRange(DSPLibrary)
 
         cbo_SymLib.Items.Clear()
-        DSPLibrary = Split(dsproLibList.Class1.getlib(3), "/")
+        DSPLibrary = Split(dsproLibList.LibraryList.getlib(3), "/")
         cbo_SymLib.Items.AddRange(DSPLibrary)
 
         'when the form opens, check for the config file

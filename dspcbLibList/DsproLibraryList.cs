@@ -4,7 +4,7 @@ using dspro;
 
 namespace dsproLibList
 {
-    public class Class1
+    public class LibraryList
     {
         public static dspro.Application Application { get; private set; }
         public static string getlib(short libType)
