@@ -17,19 +17,19 @@ Partial Class LL
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.OpenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ImageToolStripMenuItem = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.CheckForUpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FeedbackToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AutoStartToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.dlgOpenDir = New System.Windows.Forms.FolderBrowserDialog()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_SearchForParts = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.lbl_DnldLog = New System.Windows.Forms.Label()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.LinkLabel3 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_ChangeSFP = New System.Windows.Forms.LinkLabel()
         Me.ToolTip2 = New System.Windows.Forms.ToolTip(Me.components)
         Me.lnkLbl_Profile = New System.Windows.Forms.LinkLabel()
         Me.lbl_Email = New System.Windows.Forms.Label()
@@ -102,32 +102,32 @@ Partial Class LL
         Me.NotifyIcon1.Visible = True
         'ContextMenuStrip1
         Me.ContextMenuStrip1.ImageScalingSize = New System.Drawing.Size(20, 20)
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenToolStripMenuItem, Me.ImageToolStripMenuItem, Me.ToolStripMenuItem1, Me.FeedbackToolStripMenuItem, Me.SToolStripMenuItem, Me.HelpToolStripMenuItem, Me.ExitToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenToolStripMenuItem, Me.ToolStripSeparator1, Me.CheckForUpdateToolStripMenuItem, Me.FeedbackToolStripMenuItem, Me.AutoStartToolStripMenuItem, Me.HelpToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(367, 298)
         'OpenToolStripMenuItem
         Me.OpenToolStripMenuItem.Name = "OpenToolStripMenuItem"
         Me.OpenToolStripMenuItem.Size = New System.Drawing.Size(366, 48)
         Me.OpenToolStripMenuItem.Text = "Open Library Loader"
-        'ImageToolStripMenuItem
-        Me.ImageToolStripMenuItem.Name = "ImageToolStripMenuItem"
-        Me.ImageToolStripMenuItem.Size = New System.Drawing.Size(363, 6)
-        'ToolStripMenuItem1
-        Me.ToolStripMenuItem1.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Underline)
-        Me.ToolStripMenuItem1.ForeColor = System.Drawing.Color.Blue
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(366, 48)
-        Me.ToolStripMenuItem1.Text = "Check for Update"
+        'ToolStripSeparator1
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(363, 6)
+        'CheckForUpdateToolStripMenuItem
+        Me.CheckForUpdateToolStripMenuItem.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Underline)
+        Me.CheckForUpdateToolStripMenuItem.ForeColor = System.Drawing.Color.Blue
+        Me.CheckForUpdateToolStripMenuItem.Name = "CheckForUpdateToolStripMenuItem"
+        Me.CheckForUpdateToolStripMenuItem.Size = New System.Drawing.Size(366, 48)
+        Me.CheckForUpdateToolStripMenuItem.Text = "Check for Update"
         'FeedbackToolStripMenuItem
         Me.FeedbackToolStripMenuItem.Name = "FeedbackToolStripMenuItem"
         Me.FeedbackToolStripMenuItem.Size = New System.Drawing.Size(366, 48)
         Me.FeedbackToolStripMenuItem.Text = "Feedback"
-        'SToolStripMenuItem
-        Me.SToolStripMenuItem.Checked = True
-        Me.SToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.SToolStripMenuItem.Name = "SToolStripMenuItem"
-        Me.SToolStripMenuItem.Size = New System.Drawing.Size(366, 48)
-        Me.SToolStripMenuItem.Text = "Auto Start"
+        'AutoStartToolStripMenuItem
+        Me.AutoStartToolStripMenuItem.Checked = True
+        Me.AutoStartToolStripMenuItem.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.AutoStartToolStripMenuItem.Name = "AutoStartToolStripMenuItem"
+        Me.AutoStartToolStripMenuItem.Size = New System.Drawing.Size(366, 48)
+        Me.AutoStartToolStripMenuItem.Text = "Auto Start"
         'HelpToolStripMenuItem
         Me.HelpToolStripMenuItem.BackColor = System.Drawing.SystemColors.Control
         Me.HelpToolStripMenuItem.Font = New System.Drawing.Font("Segoe UI", 9.0!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -148,26 +148,26 @@ Partial Class LL
         Me.Label3.TabIndex = 18
         Me.Label3.Text = "Your ECAD Tool"
         Me.ToolTip2.SetToolTip(Me.Label3, "ECAD tool that you have installed.")
-        'LinkLabel1
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Location = New System.Drawing.Point(334, 17)
-        Me.LinkLabel1.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(218, 32)
-        Me.LinkLabel1.TabIndex = 19
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Search for Parts"
-        Me.LinkLabel1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
-        'LinkLabel2
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(1024, 17)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(74, 32)
-        Me.LinkLabel2.TabIndex = 20
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        'LnkLbl_SearchForParts
+        Me.LnkLbl_SearchForParts.AutoSize = True
+        Me.LnkLbl_SearchForParts.Location = New System.Drawing.Point(334, 17)
+        Me.LnkLbl_SearchForParts.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.LnkLbl_SearchForParts.Name = "LnkLbl_SearchForParts"
+        Me.LnkLbl_SearchForParts.Size = New System.Drawing.Size(218, 32)
+        Me.LnkLbl_SearchForParts.TabIndex = 19
+        Me.LnkLbl_SearchForParts.TabStop = True
+        Me.LnkLbl_SearchForParts.Text = "Search for Parts"
+        Me.LnkLbl_SearchForParts.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'LnkLbl_Help
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(1024, 17)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(74, 32)
+        Me.LnkLbl_Help.TabIndex = 20
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         'lbl_DnldLog
         Me.lbl_DnldLog.AutoSize = True
         Me.lbl_DnldLog.Location = New System.Drawing.Point(26, 217)
@@ -176,17 +176,17 @@ Partial Class LL
         Me.lbl_DnldLog.Size = New System.Drawing.Size(103, 32)
         Me.lbl_DnldLog.TabIndex = 21
         Me.lbl_DnldLog.Text = "History"
-        'LinkLabel3
-        Me.LinkLabel3.AutoSize = True
-        Me.LinkLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel3.Location = New System.Drawing.Point(546, 25)
-        Me.LinkLabel3.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
-        Me.LinkLabel3.Name = "LinkLabel3"
-        Me.LinkLabel3.Size = New System.Drawing.Size(96, 25)
-        Me.LinkLabel3.TabIndex = 31
-        Me.LinkLabel3.TabStop = True
-        Me.LinkLabel3.Text = "(Change)"
-        Me.LinkLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        'LnkLbl_ChangeSFP
+        Me.LnkLbl_ChangeSFP.AutoSize = True
+        Me.LnkLbl_ChangeSFP.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LnkLbl_ChangeSFP.Location = New System.Drawing.Point(546, 25)
+        Me.LnkLbl_ChangeSFP.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.LnkLbl_ChangeSFP.Name = "LnkLbl_ChangeSFP"
+        Me.LnkLbl_ChangeSFP.Size = New System.Drawing.Size(96, 25)
+        Me.LnkLbl_ChangeSFP.TabIndex = 31
+        Me.LnkLbl_ChangeSFP.TabStop = True
+        Me.LnkLbl_ChangeSFP.Text = "(Change)"
+        Me.LnkLbl_ChangeSFP.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         'lnkLbl_Profile
         Me.lnkLbl_Profile.AutoSize = True
         Me.lnkLbl_Profile.Location = New System.Drawing.Point(680, 17)
@@ -272,7 +272,7 @@ Partial Class LL
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(1138, 490)
-        Me.Controls.Add(Me.LinkLabel3)
+        Me.Controls.Add(Me.LnkLbl_ChangeSFP)
         Me.Controls.Add(Me.LnkLbl_Updates)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.lnkLbl_OpenEPW)
@@ -283,8 +283,8 @@ Partial Class LL
         Me.Controls.Add(Me.lbl_Email)
         Me.Controls.Add(Me.lnkLbl_Profile)
         Me.Controls.Add(Me.lbl_DnldLog)
-        Me.Controls.Add(Me.LinkLabel2)
-        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.LnkLbl_Help)
+        Me.Controls.Add(Me.LnkLbl_SearchForParts)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.btn_Settings)
         Me.Controls.Add(Me.cbo_EcadTool)
@@ -317,13 +317,13 @@ Partial Class LL
     Friend WithEvents OpenToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents Label3 As Label
     Friend WithEvents dlgOpenDir As FolderBrowserDialog
-    Friend WithEvents LinkLabel1 As LinkLabel
-    Friend WithEvents SToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ImageToolStripMenuItem As ToolStripSeparator
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_SearchForParts As LinkLabel
+    Friend WithEvents AutoStartToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents LnkLbl_Help As LinkLabel
     Friend WithEvents lbl_DnldLog As Label
     Friend WithEvents HelpToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents CheckForUpdateToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents ToolTip2 As ToolTip
 End Class

@@ -396,7 +396,7 @@ Partial Public Class LL
     End Sub
 
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LnkLbl_SearchForParts_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
 
     End Sub
 
@@ -404,13 +404,13 @@ Partial Public Class LL
         System.Diagnostics.Process.Start("https://componentsearchengine.com/")
     End Sub
 
-    Private Sub SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SToolStripMenuItem.Click
-        If SToolStripMenuItem.Checked = True Then
-            SToolStripMenuItem.Checked = False
+    Private Sub AutoStartToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoStartToolStripMenuItem.Click
+        If AutoStartToolStripMenuItem.Checked = True Then
+            AutoStartToolStripMenuItem.Checked = False
             ' Passing True makes DeleteValue throw if the value is missing.
             My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue(Application.ProductName, True)
         Else
-            SToolStripMenuItem.Checked = True
+            AutoStartToolStripMenuItem.Checked = True
             ' The path is quoted so that paths with spaces still parse. The /minimized argument is
             ' what Form1_Shown checks to start hidden.
             My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue(Application.ProductName, """" & Application.ExecutablePath & """ /minimized")
@@ -430,8 +430,8 @@ Partial Public Class LL
         End If
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
+        LnkLbl_Help.LinkVisited = True
         System.Diagnostics.Process.Start("http://www.obratro.com/library-loader-help/")
     End Sub
 

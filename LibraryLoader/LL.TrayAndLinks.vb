@@ -13,7 +13,7 @@ Partial Public Class LL
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub CheckForUpdateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdateToolStripMenuItem.Click
         Call Process.Start("https://ecadportal.example/ga/downloads.php")
     End Sub
 
@@ -315,8 +315,8 @@ L0:
         Call Process.Start("https://ecadportal.example/tools")
     End Sub
 
-    Private Sub LinkLabel1_MouseClick(sender As Object, e As MouseEventArgs) Handles LinkLabel1.MouseClick
-        LinkLabel1.LinkVisited = True
+    Private Sub LnkLbl_SearchForParts_MouseClick(sender As Object, e As MouseEventArgs) Handles LnkLbl_SearchForParts.MouseClick
+        LnkLbl_SearchForParts.LinkVisited = True
         Dim userID As String = Nothing
         Dim webPrefix As String = "0"
         Dim SavedSFP As String = "-1"
@@ -391,7 +391,7 @@ L0:
 
     End Sub
 
-    Private Sub LinkLabel3_MouseClick(sender As Object, e As MouseEventArgs) Handles LinkLabel3.MouseClick
+    Private Sub LnkLbl_ChangeSFP_MouseClick(sender As Object, e As MouseEventArgs) Handles LnkLbl_ChangeSFP.MouseClick
         frm_SFP.ShowDialog()
     End Sub
 

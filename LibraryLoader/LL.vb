@@ -38,7 +38,7 @@ Partial Public Class LL
     Friend WithEvents Label6 As Label
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
     Friend WithEvents LnkLbl_Updates As LinkLabel
-    Friend WithEvents LinkLabel3 As LinkLabel
+    Friend WithEvents LnkLbl_ChangeSFP As LinkLabel
 
     Private Declare Auto Function IsIconic Lib "user32.dll" (ByVal hwnd As IntPtr) As Boolean
     <DllImport("shell32.dll")>

@@ -30,7 +30,7 @@ Partial Class frm_AD
         Me.btn_Browse = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txt_libDir = New System.Windows.Forms.TextBox()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.dlgOpenDir = New System.Windows.Forms.FolderBrowserDialog()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
@@ -124,17 +124,17 @@ Partial Class frm_AD
         Me.txt_libDir.Size = New System.Drawing.Size(343, 22)
         Me.txt_libDir.TabIndex = 16
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(518, 9)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(37, 17)
-        Me.LinkLabel2.TabIndex = 29
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(518, 9)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(37, 17)
+        Me.LnkLbl_Help.TabIndex = 29
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'frm_AD
         '
@@ -144,7 +144,7 @@ Partial Class frm_AD
         Me.ClientSize = New System.Drawing.Size(567, 209)
         Me.ControlBox = False
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.btn_OK)
         Me.Controls.Add(Me.btn_Cancel)
         Me.Controls.Add(Me.GroupBox2)
@@ -172,6 +172,6 @@ Partial Class frm_AD
     Friend WithEvents btn_Browse As Windows.Forms.Button
     Friend WithEvents Label1 As Windows.Forms.Label
     Friend WithEvents txt_libDir As Windows.Forms.TextBox
-    Friend WithEvents LinkLabel2 As Windows.Forms.LinkLabel
+    Friend WithEvents LnkLbl_Help As Windows.Forms.LinkLabel
     Friend WithEvents dlgOpenDir As Windows.Forms.FolderBrowserDialog
 End Class

@@ -25,7 +25,7 @@ Partial Class frm_ALTIUM
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.Chk_ShowInstruction = New System.Windows.Forms.CheckBox()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.SuspendLayout()
         '
         'btn_OK
@@ -61,17 +61,17 @@ Partial Class frm_ALTIUM
         Me.Chk_ShowInstruction.Text = "Show Library Import Instructions"
         Me.Chk_ShowInstruction.UseVisualStyleBackColor = True
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(207, 9)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(37, 17)
-        Me.LinkLabel2.TabIndex = 28
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(207, 9)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(37, 17)
+        Me.LnkLbl_Help.TabIndex = 28
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'frm_ALTIUM
         '
@@ -80,7 +80,7 @@ Partial Class frm_ALTIUM
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(263, 98)
         Me.ControlBox = False
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.btn_OK)
         Me.Controls.Add(Me.btn_Cancel)
         Me.Controls.Add(Me.Chk_ShowInstruction)
@@ -101,5 +101,5 @@ End Sub
     Friend WithEvents btn_OK As Button
     Friend WithEvents btn_Cancel As Button
     Friend WithEvents Chk_ShowInstruction As CheckBox
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
 End Class

@@ -22,7 +22,7 @@ Partial Class frm_CADENCE
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.Chk_ShowInstruction = New System.Windows.Forms.CheckBox()
@@ -42,17 +42,17 @@ Partial Class frm_CADENCE
         Me.grp_Paths.SuspendLayout()
         Me.SuspendLayout()
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(567, 9)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(37, 17)
-        Me.LinkLabel2.TabIndex = 32
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(567, 9)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(37, 17)
+        Me.LnkLbl_Help.TabIndex = 32
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'btn_OK
         '
@@ -222,7 +222,7 @@ Partial Class frm_CADENCE
         Me.Controls.Add(Me.grp_Paths)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.cbo_Version)
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.btn_OK)
         Me.Controls.Add(Me.btn_Cancel)
         Me.Controls.Add(Me.Chk_ShowInstruction)
@@ -240,7 +240,7 @@ Partial Class frm_CADENCE
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LnkLbl_Help As System.Windows.Forms.LinkLabel
     Friend WithEvents btn_OK As System.Windows.Forms.Button
     Friend WithEvents btn_Cancel As System.Windows.Forms.Button
     Friend WithEvents Chk_ShowInstruction As System.Windows.Forms.CheckBox

@@ -101,8 +101,8 @@ Public Class frm_CADENCE
         End If
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
+        LnkLbl_Help.LinkVisited = True
         System.Diagnostics.Process.Start("http://www.vendor.example/orcad-allegro-libraries/")
     End Sub
 

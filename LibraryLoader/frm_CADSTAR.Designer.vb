@@ -31,7 +31,7 @@ Partial Class frm_CADSTAR
         Me.btn_Edit = New System.Windows.Forms.Button()
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.btn_Cancel = New System.Windows.Forms.Button()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.SuspendLayout()
         '
         'Label7
@@ -108,14 +108,14 @@ Partial Class frm_CADSTAR
         Me.btn_Cancel.Text = "Cancel"
         Me.btn_Cancel.UseVisualStyleBackColor = True
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(585, 7)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.TabIndex = 7
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(585, 7)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.TabIndex = 7
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
         '
         'frm_CADSTAR
         '
@@ -133,7 +133,7 @@ Partial Class frm_CADSTAR
         Me.Controls.Add(Me.btn_Edit)
         Me.Controls.Add(Me.btn_OK)
         Me.Controls.Add(Me.btn_Cancel)
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -155,5 +155,5 @@ Partial Class frm_CADSTAR
     Friend WithEvents btn_Edit As Button
     Friend WithEvents btn_OK As Button
     Friend WithEvents btn_Cancel As Button
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
 End Class

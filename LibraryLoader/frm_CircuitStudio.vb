@@ -20,9 +20,9 @@ Public Class frm_CircuitStudio
         Me.Close()
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub LnkLbl_Help_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
         ' Specify that the link was visited.
-        Me.LinkLabel2.LinkVisited = True
+        Me.LnkLbl_Help.LinkVisited = True
         ' Navigate to a URL.
         System.Diagnostics.Process.Start("http://www.ecad-parts.example/circuitstudio-libraries/")
     End Sub

@@ -98,9 +98,9 @@ Public Class frm_DIPTRACE
 
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
 
-        LinkLabel2.LinkVisited = True
+        LnkLbl_Help.LinkVisited = True
         Process.Start("http://www.ecadvendor.example/diptrace/")
 
     End Sub

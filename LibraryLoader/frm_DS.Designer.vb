@@ -25,8 +25,8 @@ Partial Class frm_DS
         Me.cbo_SymLib = New System.Windows.Forms.ComboBox()
         Me.cbo_PcbLib = New System.Windows.Forms.ComboBox()
         Me.cbo_PrtLib = New System.Windows.Forms.ComboBox()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.btn_Cancel = New System.Windows.Forms.Button()
+        Me.btn_OK = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -66,25 +66,25 @@ Partial Class frm_DS
         Me.cbo_PrtLib.Size = New System.Drawing.Size(316, 39)
         Me.cbo_PrtLib.TabIndex = 2
         '
-        'Button1
+        'btn_Cancel
         '
-        Me.Button1.Location = New System.Drawing.Point(482, 358)
-        Me.Button1.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(200, 54)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "Cancel"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btn_Cancel.Location = New System.Drawing.Point(482, 358)
+        Me.btn_Cancel.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
+        Me.btn_Cancel.Name = "btn_Cancel"
+        Me.btn_Cancel.Size = New System.Drawing.Size(200, 54)
+        Me.btn_Cancel.TabIndex = 3
+        Me.btn_Cancel.Text = "Cancel"
+        Me.btn_Cancel.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btn_OK
         '
-        Me.Button2.Location = New System.Drawing.Point(266, 358)
-        Me.Button2.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(200, 54)
-        Me.Button2.TabIndex = 4
-        Me.Button2.Text = "OK"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btn_OK.Location = New System.Drawing.Point(266, 358)
+        Me.btn_OK.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
+        Me.btn_OK.Name = "btn_OK"
+        Me.btn_OK.Size = New System.Drawing.Size(200, 54)
+        Me.btn_OK.TabIndex = 4
+        Me.btn_OK.Text = "OK"
+        Me.btn_OK.UseVisualStyleBackColor = True
         '
         'Label1
         '
@@ -165,8 +165,8 @@ Partial Class frm_DS
         Me.Controls.Add(Me.chk_SuppressOverwrite)
         Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btn_OK)
+        Me.Controls.Add(Me.btn_Cancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Margin = New System.Windows.Forms.Padding(8, 8, 8, 8)
         Me.MaximizeBox = False
@@ -185,8 +185,8 @@ Partial Class frm_DS
     Friend WithEvents cbo_SymLib As System.Windows.Forms.ComboBox
     Friend WithEvents cbo_PcbLib As System.Windows.Forms.ComboBox
     Friend WithEvents cbo_PrtLib As System.Windows.Forms.ComboBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents btn_OK As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

@@ -36,7 +36,7 @@ Partial Class frm_DXDPADS
         Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.dlgOpenDir = New System.Windows.Forms.FolderBrowserDialog()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -183,17 +183,17 @@ Partial Class frm_DXDPADS
         Me.Label5.TabIndex = 19
         Me.Label5.Text = "* xDX DataBook ready symbols will have all attribute values set to ?"
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(504, 9)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(37, 17)
-        Me.LinkLabel2.TabIndex = 37
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(504, 9)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(37, 17)
+        Me.LnkLbl_Help.TabIndex = 37
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'frm_DXDPADS
         '
@@ -202,7 +202,7 @@ Partial Class frm_DXDPADS
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(552, 269)
         Me.ControlBox = False
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.btn_OK)
@@ -235,5 +235,5 @@ Partial Class frm_DXDPADS
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents chk_DXDB As System.Windows.Forms.CheckBox
     Friend WithEvents Label5 As Label
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
 End Class

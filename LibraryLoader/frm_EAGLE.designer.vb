@@ -36,7 +36,7 @@ Partial Class frm_EAGLE
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.Chk_ShowInstruction = New System.Windows.Forms.CheckBox()
         Me.InstallerClass1 = New Library_Loader.OffLine.Installer.InstallerClass()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
@@ -162,17 +162,17 @@ Partial Class frm_EAGLE
         Me.Chk_ShowInstruction.Text = "Show Library Import Instructions"
         Me.Chk_ShowInstruction.UseVisualStyleBackColor = True
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(518, 9)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(37, 17)
-        Me.LinkLabel2.TabIndex = 27
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(518, 9)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(37, 17)
+        Me.LnkLbl_Help.TabIndex = 27
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'frm_EAGLE
         '
@@ -181,7 +181,7 @@ Partial Class frm_EAGLE
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(567, 235)
         Me.ControlBox = False
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.lbl_EagleExe)
         Me.Controls.Add(Me.GroupBox1)
@@ -216,5 +216,5 @@ Partial Class frm_EAGLE
     Friend WithEvents lbl_EagleExe As Label
     Friend WithEvents GroupBox2 As GroupBox
     Friend WithEvents Chk_ShowInstruction As CheckBox
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
 End Class

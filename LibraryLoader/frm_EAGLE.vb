@@ -233,8 +233,8 @@ Public Class frm_EAGLE
         End If
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
+        LnkLbl_Help.LinkVisited = True
         Process.Start("http://www.ecad-vendor.example/eagle/")
     End Sub
 

@@ -16,8 +16,8 @@ Public Class frm_EasyEDA
         Me.Close()
     End Sub
 
-    Private Sub LinkLabel2_Click(sender As Object, e As EventArgs) Handles LinkLabel2.Click
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_Click(sender As Object, e As EventArgs) Handles LnkLbl_Help.Click
+        LnkLbl_Help.LinkVisited = True
         System.Diagnostics.Process.Start("http://www.obratro.example/easyeda-instructions/")
     End Sub
 

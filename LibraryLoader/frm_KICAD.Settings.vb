@@ -102,8 +102,8 @@ Partial Public Class frm_KICAD
         Next
         Return False
     End Function
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
+        LnkLbl_Help.LinkVisited = True
         System.Diagnostics.Process.Start("http://www.ecad-parts.example/kicad/")
     End Sub
 

@@ -47,7 +47,7 @@ Partial Public Class frm_KICAD
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.dlgOpenDir = New System.Windows.Forms.FolderBrowserDialog()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.txt_SYM = New System.Windows.Forms.TextBox()
         Me.lbl_SYM = New System.Windows.Forms.Label()
         Me.GroupBox2.SuspendLayout()
@@ -228,17 +228,17 @@ Partial Public Class frm_KICAD
         Me.btn_Cancel.Text = "Cancel"
         Me.btn_Cancel.UseVisualStyleBackColor = True
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(1036, 17)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(70, 31)
-        Me.LinkLabel2.TabIndex = 26
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(1036, 17)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(70, 31)
+        Me.LnkLbl_Help.TabIndex = 26
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'txt_SYM
         '
@@ -266,7 +266,7 @@ Partial Public Class frm_KICAD
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(1132, 689)
         Me.ControlBox = False
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.btn_OK)
@@ -299,7 +299,7 @@ Partial Public Class frm_KICAD
     Friend WithEvents lbl_PCB As Label
     Friend WithEvents txt_DOC As TextBox
     Friend WithEvents lbl_DOC As Label
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
     Friend WithEvents txt_3D As TextBox
     Friend WithEvents lbl_3D As Label
     Friend WithEvents txt_SYM As TextBox

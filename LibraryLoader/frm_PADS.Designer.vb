@@ -29,8 +29,8 @@ Partial Class frm_PADS
         Me.Label2 = New System.Windows.Forms.Label()
         Me.cbo_PcbLib = New System.Windows.Forms.ComboBox()
         Me.cbo_PrtLib = New System.Windows.Forms.ComboBox()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btn_OK = New System.Windows.Forms.Button()
+        Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.chk_SuppressOverwrite = New System.Windows.Forms.CheckBox()
         Me.GroupBox1.SuspendLayout()
@@ -113,25 +113,25 @@ Partial Class frm_PADS
         Me.cbo_PrtLib.Size = New System.Drawing.Size(348, 39)
         Me.cbo_PrtLib.TabIndex = 2
         '
-        'Button2
+        'btn_OK
         '
-        Me.Button2.Location = New System.Drawing.Point(210, 376)
-        Me.Button2.Margin = New System.Windows.Forms.Padding(8)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(200, 54)
-        Me.Button2.TabIndex = 8
-        Me.Button2.Text = "OK"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btn_OK.Location = New System.Drawing.Point(210, 376)
+        Me.btn_OK.Margin = New System.Windows.Forms.Padding(8)
+        Me.btn_OK.Name = "btn_OK"
+        Me.btn_OK.Size = New System.Drawing.Size(200, 54)
+        Me.btn_OK.TabIndex = 8
+        Me.btn_OK.Text = "OK"
+        Me.btn_OK.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btn_Cancel
         '
-        Me.Button1.Location = New System.Drawing.Point(426, 376)
-        Me.Button1.Margin = New System.Windows.Forms.Padding(8)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(200, 54)
-        Me.Button1.TabIndex = 7
-        Me.Button1.Text = "Cancel"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btn_Cancel.Location = New System.Drawing.Point(426, 376)
+        Me.btn_Cancel.Margin = New System.Windows.Forms.Padding(8)
+        Me.btn_Cancel.Name = "btn_Cancel"
+        Me.btn_Cancel.Size = New System.Drawing.Size(200, 54)
+        Me.btn_Cancel.TabIndex = 7
+        Me.btn_Cancel.Text = "Cancel"
+        Me.btn_Cancel.UseVisualStyleBackColor = True
         '
         'LnkLbl_Help
         '
@@ -165,8 +165,8 @@ Partial Class frm_PADS
         Me.Controls.Add(Me.chk_SuppressOverwrite)
         Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btn_OK)
+        Me.Controls.Add(Me.btn_Cancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Margin = New System.Windows.Forms.Padding(8)
         Me.MaximizeBox = False
@@ -189,8 +189,8 @@ Partial Class frm_PADS
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents cbo_PcbLib As System.Windows.Forms.ComboBox
     Friend WithEvents cbo_PrtLib As System.Windows.Forms.ComboBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_OK As System.Windows.Forms.Button
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
     Friend WithEvents LnkLbl_Help As System.Windows.Forms.LinkLabel
     Friend WithEvents chk_SuppressOverwrite As System.Windows.Forms.CheckBox
 End Class

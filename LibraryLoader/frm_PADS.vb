@@ -35,7 +35,7 @@ Public Class frm_PADS
         End Function
     End Class
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub btn_Cancel_Click(sender As System.Object, e As System.EventArgs) Handles btn_Cancel.Click
         Close()
 
     End Sub
@@ -121,7 +121,7 @@ Public Class frm_PADS
         If System.IO.File.Exists(Application.UserAppDataPath & "\..\" & "PADS.xml") Then
             Dim xmlSructure As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & "PADS.xml") With {.DtdProcessing = DtdProcessing.Ignore}
 
-            ' Elements are matched by name at any depth, so the nesting written by Button2_Click
+            ' Elements are matched by name at any depth, so the nesting written by btn_OK_Click
             ' does not matter here.
             While (xmlSructure.Read())
                 If xmlSructure.NodeType = XmlNodeType.Element Then
@@ -132,7 +132,7 @@ Public Class frm_PADS
                     ElseIf xmlSructure.Name = "Parts" Then
                         cbo_PrtLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
                     ElseIf xmlSructure.Name = "SuppressOverwrite" Then
-                        ' "1" is the only value that means checked, matching what Button2_Click
+                        ' "1" is the only value that means checked, matching what btn_OK_Click
                         ' writes.
                         If xmlSructure.ReadInnerXml().ToString() = "1" Then
                             chk_SuppressOverwrite.Checked = True
@@ -173,7 +173,7 @@ Public Class frm_PADS
         Return False
     End Function
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+    Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
         Dim xmlSettings = New System.Xml.XmlWriterSettings()
         xmlSettings.Indent = True
         Dim xmlSrcDb = Xml.XmlWriter.Create(Application.UserAppDataPath & "\..\" & "PADS.xml", xmlSettings)

@@ -22,23 +22,23 @@ Partial Class frm_Quadcept
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_Help = New System.Windows.Forms.LinkLabel()
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.btn_Cancel = New System.Windows.Forms.Button()
         Me.Chk_ShowInstruction = New System.Windows.Forms.CheckBox()
         Me.SuspendLayout()
         '
-        'LinkLabel2
+        'LnkLbl_Help
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Location = New System.Drawing.Point(414, 17)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(74, 32)
-        Me.LinkLabel2.TabIndex = 40
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Help"
-        Me.LinkLabel2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.LnkLbl_Help.AutoSize = True
+        Me.LnkLbl_Help.Location = New System.Drawing.Point(414, 17)
+        Me.LnkLbl_Help.Margin = New System.Windows.Forms.Padding(8, 0, 8, 0)
+        Me.LnkLbl_Help.Name = "LnkLbl_Help"
+        Me.LnkLbl_Help.Size = New System.Drawing.Size(74, 32)
+        Me.LnkLbl_Help.TabIndex = 40
+        Me.LnkLbl_Help.TabStop = True
+        Me.LnkLbl_Help.Text = "Help"
+        Me.LnkLbl_Help.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'btn_OK
         '
@@ -80,7 +80,7 @@ Partial Class frm_Quadcept
         Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(526, 190)
         Me.ControlBox = False
-        Me.Controls.Add(Me.LinkLabel2)
+        Me.Controls.Add(Me.LnkLbl_Help)
         Me.Controls.Add(Me.btn_OK)
         Me.Controls.Add(Me.btn_Cancel)
         Me.Controls.Add(Me.Chk_ShowInstruction)
@@ -96,7 +96,7 @@ Partial Class frm_Quadcept
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LnkLbl_Help As LinkLabel
     Friend WithEvents btn_OK As Button
     Friend WithEvents btn_Cancel As Button
     Friend WithEvents Chk_ShowInstruction As CheckBox

@@ -11,8 +11,8 @@ Public Class frm_Quadcept
         Me.Close()
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        LinkLabel2.LinkVisited = True
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_Help.LinkClicked
+        LnkLbl_Help.LinkVisited = True
         System.Diagnostics.Process.Start("http://www.partslibrary.example/quadcept-libraries/")
     End Sub
 

@@ -27,7 +27,7 @@ Partial Class frm_UserDetails
         Me.txt_Email = New System.Windows.Forms.TextBox()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.LnkLbl_ForgotPassword = New System.Windows.Forms.LinkLabel()
         Me.btn_OK = New System.Windows.Forms.Button()
         Me.lbl_Required = New System.Windows.Forms.Label()
         Me.SuspendLayout()
@@ -74,15 +74,15 @@ Partial Class frm_UserDetails
         Me.Label1.TabIndex = 4
         Me.Label1.Text = "Please confirm your login details:"
         '
-        'LinkLabel1
+        'LnkLbl_ForgotPassword
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Location = New System.Drawing.Point(107, 80)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(92, 13)
-        Me.LinkLabel1.TabIndex = 3
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Forgot Password?"
+        Me.LnkLbl_ForgotPassword.AutoSize = True
+        Me.LnkLbl_ForgotPassword.Location = New System.Drawing.Point(107, 80)
+        Me.LnkLbl_ForgotPassword.Name = "LnkLbl_ForgotPassword"
+        Me.LnkLbl_ForgotPassword.Size = New System.Drawing.Size(92, 13)
+        Me.LnkLbl_ForgotPassword.TabIndex = 3
+        Me.LnkLbl_ForgotPassword.TabStop = True
+        Me.LnkLbl_ForgotPassword.Text = "Forgot Password?"
         '
         'btn_OK
         '
@@ -110,7 +110,7 @@ Partial Class frm_UserDetails
         Me.ClientSize = New System.Drawing.Size(351, 128)
         Me.Controls.Add(Me.lbl_Required)
         Me.Controls.Add(Me.btn_OK)
-        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.LnkLbl_ForgotPassword)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.txt_Password)
@@ -131,7 +131,7 @@ Partial Class frm_UserDetails
     Friend WithEvents txt_Email As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents LnkLbl_ForgotPassword As System.Windows.Forms.LinkLabel
     Friend WithEvents btn_OK As System.Windows.Forms.Button
 
     Friend WithEvents lbl_Required As System.Windows.Forms.Label

@@ -154,7 +154,7 @@ Public Class frm_UserDetails
     Private Sub frm_UserDetails_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub LnkLbl_ForgotPassword_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LnkLbl_ForgotPassword.LinkClicked
         System.Diagnostics.Process.Start("https://parts-search.example/resetPassword.php")
     End Sub
 
@@ -165,7 +165,7 @@ Public Class frm_UserDetails
     Private Sub txt_Password_TextChanged(sender As Object, e As EventArgs) Handles txt_Password.TextChanged
         lbl_Required.Text = Nothing
     End Sub
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LnkLbl_Help_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
         System.Diagnostics.Process.Start("https://parts-search.example/ga")
     End Sub
 

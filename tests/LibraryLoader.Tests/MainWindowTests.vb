@@ -126,13 +126,13 @@ Public Class MainWindowTests
     Sub Auto_Start_writes_and_removes_the_Run_value_and_the_setting_follows()
         WriteMainSettings()
         Dim ll = MainWindow()
-        ll.SToolStripMenuItem.Checked = False
+        ll.AutoStartToolStripMenuItem.Checked = False
 
-        CallPrivate(ll, "SToolStripMenuItem_Click", ll, EventArgs.Empty)
+        CallPrivate(ll, "AutoStartToolStripMenuItem_Click", ll, EventArgs.Empty)
         Assert.Equal("""" & Application.ExecutablePath & """ /minimized", RunValue())
         Assert.Equal("True", ReadSetting("LibraryLoader.xml", "AutoStart"))
 
-        CallPrivate(ll, "SToolStripMenuItem_Click", ll, EventArgs.Empty)
+        CallPrivate(ll, "AutoStartToolStripMenuItem_Click", ll, EventArgs.Empty)
         Assert.Null(RunValue())
         Assert.Equal("False", ReadSetting("LibraryLoader.xml", "AutoStart"))
     End Sub

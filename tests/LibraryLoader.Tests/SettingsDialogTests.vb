@@ -150,7 +150,7 @@ Public Class SettingsDialogTests
                                     f.cbo_SymLib.SelectedIndex = 2
                                     f.cbo_PcbLib.SelectedIndex = 1
                                     f.cbo_PrtLib.SelectedIndex = 0
-                                    Click(f, "Button2")
+                                    Click(f, "btn_OK")
                                 End Sub)
         Assert.EndsWith("Passives", ReadSetting("PADS.xml", "Logic"))
         WithDialog(Of frm_PADS)(Sub(f) Assert.Equal(1, f.cbo_PcbLib.SelectedIndex))
