@@ -152,8 +152,7 @@ Partial Public Class LL
         StopWatching()
 
 
-        ' The dialog result is compared by its name, "OK".
-        If dlgOpenDir.ShowDialog().ToString() = "OK" Then
+        If dlgOpenDir.ShowDialog() = DialogResult.OK Then
             txt_watchpath.Text = dlgOpenDir.SelectedPath
             UpdateXML()
         End If
@@ -244,67 +243,67 @@ Partial Public Class LL
             While mXmlReader.Read
                 If (mXmlReader.NodeType = XmlNodeType.Element) Then
                     If mXmlReader.Name = "userID" Then
-                        userid = mXmlReader.ReadElementContentAsString.ToString
+                        userid = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "title" Then
-                        title = mXmlReader.ReadElementContentAsString.ToString
+                        title = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "firstName" Then
-                        firstname = mXmlReader.ReadElementContentAsString.ToString
+                        firstname = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "lastName" Then
-                        lastname = mXmlReader.ReadElementContentAsString.ToString
+                        lastname = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "jobRole" Then
-                        jobrole = mXmlReader.ReadElementContentAsString.ToString
+                        jobrole = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "emailAddress" Then
-                        emailAddress = mXmlReader.ReadElementContentAsString.ToString
+                        emailAddress = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "password" Then
-                        password = mXmlReader.ReadElementContentAsString.ToString
+                        password = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "publicAlias" Then
-                        publicalias = mXmlReader.ReadElementContentAsString.ToString
+                        publicalias = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "toolDialog" Then
-                        toolDialog = mXmlReader.ReadElementContentAsString.ToString
+                        toolDialog = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "webPrefix" Then
-                        webPrefix = mXmlReader.ReadElementContentAsString.ToString
+                        webPrefix = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "country" Then
-                        SamacCountry = mXmlReader.ReadElementContentAsString.ToString
+                        SamacCountry = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "company" Then
-                        company = mXmlReader.ReadElementContentAsString.ToString
+                        company = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "fem" Then
-                        fem = mXmlReader.ReadElementContentAsString.ToString
+                        fem = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "sfp" Then
-                        sfp = mXmlReader.ReadElementContentAsString.ToString
+                        sfp = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "state" Then
-                        state = mXmlReader.ReadElementContentAsString.ToString
+                        state = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "town" Then
-                        town = mXmlReader.ReadElementContentAsString.ToString
+                        town = mXmlReader.ReadElementContentAsString
                     End If
 
                 End If

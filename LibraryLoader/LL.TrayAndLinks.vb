@@ -146,7 +146,7 @@ L0:
                 If xmlreader.NodeType = XmlNodeType.Element Then
                     Select Case xmlreader.Name
                         Case "webPrefix"
-                            webPrefix = xmlreader.ReadElementContentAsString.ToString
+                            webPrefix = xmlreader.ReadElementContentAsString
                     End Select
                 End If
             Loop
@@ -230,7 +230,7 @@ L0:
         OpenFileDialog1.InitialDirectory = txt_watchpath.Text
         OpenFileDialog1.Filter = "ECAD Model Files|*.epw;LIB_*.zip;*-part*.zip;*-PCB-*.zip"
         OpenFileDialog1.FileName = Nothing
-        If OpenFileDialog1.ShowDialog().ToString = "OK" Then
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             selectedFile = OpenFileDialog1.FileName()
             fileName = System.IO.Path.GetFileName(selectedFile)
             CopyFile(selectedFile, txt_watchpath.Text + "\" + fileName, False, True)
@@ -333,13 +333,13 @@ L0:
                     If xmlreader.Name = "userID" Then
                         ' ReadElementContentAsString moves past the element, and the last occurrence in the file
                         ' wins.
-                        userID = xmlreader.ReadElementContentAsString.ToString
+                        userID = xmlreader.ReadElementContentAsString
                     End If
                     If xmlreader.Name = "webPrefix" Then
-                        webPrefix = xmlreader.ReadElementContentAsString.ToString
+                        webPrefix = xmlreader.ReadElementContentAsString
                     End If
                     If xmlreader.Name = "sfp" Then
-                        SavedSFP = xmlreader.ReadElementContentAsString.ToString
+                        SavedSFP = xmlreader.ReadElementContentAsString
                     End If
                 End If
             Loop
@@ -358,7 +358,7 @@ L0:
                     If xmlreader.NodeType = XmlNodeType.Element Then
                         Select Case xmlreader.Name
                             Case "webPrefix"
-                                webPrefix = xmlreader.ReadElementContentAsString.ToString
+                                webPrefix = xmlreader.ReadElementContentAsString
                         End Select
                     End If
                 Loop

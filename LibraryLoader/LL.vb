@@ -106,13 +106,13 @@ Partial Public Class LL
             Do While (ReadingLL.Read())
                 If ReadingLL.NodeType = XmlNodeType.Element Then
                     If ReadingLL.Name = "DownloadsFolder" Then
-                        downloadsFolder = ReadingLL.ReadElementContentAsString.ToString()
+                        downloadsFolder = ReadingLL.ReadElementContentAsString
                     ElseIf ReadingLL.Name = "YourEcadTool" Then
-                        cbo_EcadTool.SelectedItem = ReadingLL.ReadElementContentAsString.ToString()
+                        cbo_EcadTool.SelectedItem = ReadingLL.ReadElementContentAsString
                     ElseIf ReadingLL.Name = "AutoStart" Then
                         For Each itm In ContextMenuStrip1.Items
                             If itm.ToString = "Auto Start" Then
-                                If ReadingLL.ReadInnerXml.ToString = "True" Then
+                                If ReadingLL.ReadInnerXml = "True" Then
                                     itm.Checked = True
                                     ' The quoted path plus " /minimized" matches the argument
                                     ' tested above, so an auto-started copy comes up hidden.
@@ -123,9 +123,9 @@ Partial Public Class LL
                             End If
                         Next
                     ElseIf ReadingLL.Name = "userID" Then
-                        saUserName = ReadingLL.ReadElementContentAsString.ToString()
+                        saUserName = ReadingLL.ReadElementContentAsString
                     ElseIf ReadingLL.Name = "emailAddress" Then
-                        saEmailAddress = ReadingLL.ReadElementContentAsString.ToString()
+                        saEmailAddress = ReadingLL.ReadElementContentAsString
                         If saEmailAddress <> "" Then
                             lbl_Email.Text = "User Name: " + saEmailAddress
                             UserName = False
@@ -633,7 +633,7 @@ L0:
             Dim reader As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & settingsFile) With {.XmlResolver = Nothing}
             Do While reader.Read()
                 If reader.NodeType = XmlNodeType.Element AndAlso reader.Name = name Then
-                    value = reader.ReadElementContentAsString.ToString
+                    value = reader.ReadElementContentAsString
                 End If
             Loop
             reader.Close()

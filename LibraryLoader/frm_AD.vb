@@ -50,11 +50,8 @@ Partial Public Class frm_AD
         End Function
     End Class
     Private Sub btn_Browse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Browse.Click
-        Dim strResult As String
-        strResult = dlgOpenDir.ShowDialog().ToString
-        If strResult = "OK" Then
-            Dim selectpath As String = dlgOpenDir.SelectedPath
-            txt_libDir.Text = selectpath
+        If dlgOpenDir.ShowDialog() = DialogResult.OK Then
+            txt_libDir.Text = dlgOpenDir.SelectedPath
         End If
     End Sub
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
@@ -101,9 +98,9 @@ Partial Public Class frm_AD
             While (xtr.Read())
                 If xtr.NodeType = XmlNodeType.Element Then
                     If xtr.Name = "Directory" Then
-                        txt_libDir.Text = xtr.ReadElementContentAsString.ToString()
+                        txt_libDir.Text = xtr.ReadElementContentAsString
                     ElseIf xtr.Name = "ShowInstruction" Then
-                        If xtr.ReadInnerXml.ToString = "1" Then
+                        If xtr.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False

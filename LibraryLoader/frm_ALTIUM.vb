@@ -51,7 +51,7 @@ Public Class frm_ALTIUM
                     If (myReader.Name = "ShowInstruction") Then
                         ' ReadInnerXml moves the reader past this element; if it repeats, the last
                         ' value wins.
-                        If (myReader.ReadInnerXml().ToString() = "1") Then
+                        If (myReader.ReadInnerXml() = "1") Then
                             chk_ShowInstruction.Checked =  True
                         Else
                             chk_ShowInstruction.Checked =  False
@@ -70,7 +70,7 @@ Public Class frm_ALTIUM
             If myReader.NodeType = Xml.XmlNodeType.Element Then
 
                 If (myReader.Name = "fem") Then
-                    FEM = myReader.ReadInnerXml().ToString()
+                    FEM = myReader.ReadInnerXml()
                 End If
 
             End If

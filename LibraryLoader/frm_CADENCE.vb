@@ -63,20 +63,20 @@ Public Class frm_CADENCE
                 If (xml_read.NodeType = XmlNodeType.Element) Then
                     If (xml_read.Name = "ShowInstruction") Then
                         ' Any value other than "1" unchecks the box.
-                        If (xml_read.ReadInnerXml.ToString = "1") Then
+                        If (xml_read.ReadInnerXml = "1") Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf (xml_read.Name = "Version") Then
-                        tmp_version = xml_read.ReadElementContentAsString.ToString
+                        tmp_version = xml_read.ReadElementContentAsString
                     Else
                         If (xml_read.Name = "padpath") Then
-                            txt_pad.Text = xml_read.ReadElementContentAsString.ToString
+                            txt_pad.Text = xml_read.ReadElementContentAsString
                         ElseIf (xml_read.Name = "psmpath") Then
-                            txt_psm.Text = xml_read.ReadElementContentAsString.ToString
+                            txt_psm.Text = xml_read.ReadElementContentAsString
                         ElseIf (xml_read.Name = "steppath") Then
-                            txt_stp.Text = xml_read.ReadElementContentAsString.ToString
+                            txt_stp.Text = xml_read.ReadElementContentAsString
                         End If
                     End If
                 End If
@@ -88,7 +88,7 @@ Public Class frm_CADENCE
         Do While (xml_read.Read())
             If (xml_read.NodeType = XmlNodeType.Element) Then
                 If (xml_read.Name = "fem") Then
-                    FEM = xml_read.ReadInnerXml.ToString
+                    FEM = xml_read.ReadInnerXml
                 End If
             End If
         Loop

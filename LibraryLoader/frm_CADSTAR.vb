@@ -56,7 +56,7 @@ Public Class frm_CADSTAR
         Dim LlReader As XmlReader = New XmlTextReader(Application.UserAppDataPath + "\..\LibraryLoader.xml")
         While (LlReader.Read())
             If LlReader.NodeType = XmlNodeType.Element AndAlso LlReader.Name = "fem" Then
-                FEM = LlReader.ReadInnerXml().ToString()
+                FEM = LlReader.ReadInnerXml()
             End If
         End While
         LlReader.Close()

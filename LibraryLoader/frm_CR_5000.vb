@@ -115,35 +115,35 @@ Public Class frm_CR_5000
             While settingFile.Read
                 If settingFile.NodeType = Xml.XmlNodeType.Element Then
                     If settingFile.Name = "LibraryPath" Then
-                        txt_symLib.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_symLib.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "PartLibrary" Then
-                        txt_prtLib.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_prtLib.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "PackageLibrary" Then
-                        txt_pkgLib.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_pkgLib.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "FootprintLibrary" Then
-                        txt_ftpLib.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_ftpLib.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "AccurateShapePartPath" Then
-                        txt_model3D.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_model3D.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "ShowInstruction" Then
-                        If settingFile.ReadInnerXml.ToString = "1" Then
+                        If settingFile.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf settingFile.Name = "Top" Then
-                        txt_YNT.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNT.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "Inner" Then
-                        txt_YNI.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNI.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "Bottom" Then
-                        txt_YNB.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNB.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "CompArea-Top" Then
-                        txt_YNCT.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNCT.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "Silk-Top" Then
-                        txt_YNST.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNST.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "Assembly-Top" Then
-                        txt_YNAT.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNAT.Text = settingFile.ReadElementContentAsString
                     ElseIf settingFile.Name = "Resist-Top" Then
-                        txt_YNRT.Text = settingFile.ReadElementContentAsString.ToString
+                        txt_YNRT.Text = settingFile.ReadElementContentAsString
                     End If
                 End If
             End While
@@ -156,7 +156,7 @@ Public Class frm_CR_5000
         While settingFile3.Read
             If settingFile3.NodeType = Xml.XmlNodeType.Element Then
                 If settingFile3.Name = "fem" Then
-                    FEM = settingFile3.ReadInnerXml.ToString
+                    FEM = settingFile3.ReadInnerXml
                 End If
             End If
         End While
@@ -197,7 +197,7 @@ Public Class frm_CR_5000
         ofd.Filter = "Part Library Files|*.prt"
         ofd.FileName = Nothing
         ' Compares the DialogResult name, so only OK updates the path.
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_prtLib.Text = ofd.FileName
         End If
 
@@ -209,7 +209,7 @@ Public Class frm_CR_5000
 
         ofd.Filter = "Package Library Files|*.pkg"
         ofd.FileName = Nothing
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_pkgLib.Text = ofd.FileName
         End If
 
@@ -221,7 +221,7 @@ Public Class frm_CR_5000
 
         ofd.Filter = "Package Library Files|*.ftp"
         ofd.FileName = Nothing
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_ftpLib.Text = ofd.FileName
         End If
     End Sub

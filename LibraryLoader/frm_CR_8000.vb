@@ -116,37 +116,37 @@ Public Class frm_CR_8000
                     If xlr1.Name = "LibraryPath" Then
                         ' Option Compare Text makes these name tests case-insensitive.
                         ' ReadElementContentAsString moves the reader past the element before the next Read.
-                        txt_symLib.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_symLib.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "PartLibrary" Then
-                        txt_prtLib.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_prtLib.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "PackageLibrary" Then
-                        txt_pkgLib.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_pkgLib.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "FootprintLibrary" Then
-                        txt_ftpLib.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_ftpLib.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "AccurateShapePartPath" Then
-                        txt_model3D.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_model3D.Text = xlr1.ReadElementContentAsString
 
                     ElseIf xlr1.Name = "ShowInstruction" Then
-                        If xlr1.ReadInnerXml.ToString = "1" Then
+                        If xlr1.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
                         End If
 
                     ElseIf xlr1.Name = "Top" Then
-                        txt_YNT.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNT.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "Inner" Then
-                        txt_YNI.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNI.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "Bottom" Then
-                        txt_YNB.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNB.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "CompArea-Top" Then
-                        txt_YNCT.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNCT.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "Silk-Top" Then
-                        txt_YNST.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNST.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "Assembly-Top" Then
-                        txt_YNAT.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNAT.Text = xlr1.ReadElementContentAsString
                     ElseIf xlr1.Name = "Resist-Top" Then
-                        txt_YNRT.Text = xlr1.ReadElementContentAsString.ToString
+                        txt_YNRT.Text = xlr1.ReadElementContentAsString
                     End If
                 End If
             Loop
@@ -163,7 +163,7 @@ Public Class frm_CR_8000
         Do While (xlr2.Read())
             If (xlr2.NodeType = XmlNodeType.Element) Then
                 If xlr2.Name = "fem" Then
-                    FEM = xlr2.ReadInnerXml.ToString
+                    FEM = xlr2.ReadInnerXml
                 End If
             End If
         Loop
@@ -204,7 +204,7 @@ Public Class frm_CR_8000
         ofd.Filter = "Part Library Files|*.prt"
         ofd.FileName = Nothing
         ' This compares the DialogResult's enum name as text, which matches only DialogResult.OK.
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_prtLib.Text = ofd.FileName
         End If
     End Sub
@@ -213,7 +213,7 @@ Public Class frm_CR_8000
         ofd.InitialDirectory = ""
         ofd.Filter = "Package Library Files|*.pkg"
         ofd.FileName = Nothing
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_pkgLib.Text = ofd.FileName
         End If
     End Sub
@@ -222,7 +222,7 @@ Public Class frm_CR_8000
         ofd.InitialDirectory = ""
         ofd.Filter = "Footprint Library Files|*.ftp"
         ofd.FileName = Nothing
-        If ofd.ShowDialog.ToString = "OK" Then
+        If ofd.ShowDialog() = DialogResult.OK Then
             txt_ftpLib.Text = ofd.FileName
         End If
     End Sub

@@ -46,7 +46,7 @@ Public Class frm_CircuitStudio
                         If reader.Name = "ShowInstruction" Then
                             ' Any value other than "1", including an empty element, leaves the box
                             ' unchecked.
-                            If reader.ReadInnerXml.ToString = "1" Then
+                            If reader.ReadInnerXml = "1" Then
                                 Me.Chk_ShowInstruction.Checked = True
                             Else
                                 Me.Chk_ShowInstruction.Checked = False
@@ -69,7 +69,7 @@ Public Class frm_CircuitStudio
                 Case XmlNodeType.Element
                     ' If several "fem" elements exist, the last one wins.
                     If reader.Name = "fem" Then
-                        Me.FEM = reader.ReadInnerXml.ToString
+                        Me.FEM = reader.ReadInnerXml
                     End If
             End Select
         Loop

@@ -65,7 +65,7 @@ Public Class frm_DIPTRACE
 
                             '0 = don't check checkbox
                             '1 = check checkbox
-                            If xmlreader.ReadInnerXml().ToString = "1" Then
+                            If xmlreader.ReadInnerXml() = "1" Then
                                 Chk_ShowInstruction.Checked = True
                             Else
                                 Chk_ShowInstruction.Checked = False
@@ -73,7 +73,7 @@ Public Class frm_DIPTRACE
 
                         '3d models folder
                         ElseIf xmlreader.Name = "models3d" Then
-                            txt_3D.Text = xmlreader.ReadElementContentAsString().ToString
+                            txt_3D.Text = xmlreader.ReadElementContentAsString()
                         End If
 
                 End Select
@@ -89,7 +89,7 @@ Public Class frm_DIPTRACE
                 Case XmlNodeType.Element
 
                     If xmlreader1.Name = "fem" Then
-                        FEM = xmlreader1.ReadInnerXml().ToString
+                        FEM = xmlreader1.ReadInnerXml()
                     End If
 
             End Select

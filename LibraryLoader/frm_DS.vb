@@ -38,18 +38,18 @@ Public Class frm_DS
                     If reader.Name = "Schematic" Then
                         ' ReadElementContentAsString moves the reader past this element, so the next Read
                         ' continues with the following node.
-                        PathtoLib = reader.ReadElementContentAsString.ToString
+                        PathtoLib = reader.ReadElementContentAsString
                         ' A saved name selects only if it matches an item already in the list, so
                         ' the lists must be filled before the file is read.
                         cbo_SymLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "PCB" Then
-                        PathtoLib = reader.ReadElementContentAsString.ToString
+                        PathtoLib = reader.ReadElementContentAsString
                         cbo_PcbLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "Components" Then
-                        PathtoLib = reader.ReadElementContentAsString.ToString
+                        PathtoLib = reader.ReadElementContentAsString
                         cbo_PrtLib.SelectedItem = PathtoLib
                     ElseIf reader.Name = "SuppressOverwrite" Then
-                        Dim TempString As String = reader.ReadElementContentAsString.ToString
+                        Dim TempString As String = reader.ReadElementContentAsString
                         ' Any value other than "1" leaves the box unchecked.
                         If TempString = "1" Then
                             chk_SuppressOverwrite.Checked = True
@@ -67,7 +67,7 @@ Public Class frm_DS
         While reader2.Read
             If reader2.NodeType = XmlNodeType.Element Then
                 If reader2.Name = "fem" Then
-                    FEM = reader2.ReadInnerXml.ToString
+                    FEM = reader2.ReadInnerXml
                     Exit While
                 End If
             End If
@@ -152,7 +152,7 @@ noapplication:
     End Function
 
     Private Sub frm_DS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode.ToString = "F1" Then
+        If e.KeyCode = Keys.F1 Then
             System.Diagnostics.Process.Start("http://www.obratro.com/library-loader-help/")
         End If
     End Sub

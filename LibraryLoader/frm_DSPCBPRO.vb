@@ -59,11 +59,11 @@ Public Class frm_DSPCBPRO
             Do While (x.Read())
                 If x.NodeType = XmlNodeType.Element Then
                     If x.Name = "Schematic" Then
-                        cbo_SymLib.SelectedItem = x.ReadElementContentAsString.ToString
+                        cbo_SymLib.SelectedItem = x.ReadElementContentAsString
                     ElseIf x.Name = "PCB" Then
-                        cbo_PcbLib.SelectedItem = x.ReadElementContentAsString.ToString()
+                        cbo_PcbLib.SelectedItem = x.ReadElementContentAsString
                     ElseIf x.Name = "Components" Then
-                        cbo_PrtLib.SelectedItem = x.ReadElementContentAsString.ToString()
+                        cbo_PrtLib.SelectedItem = x.ReadElementContentAsString
                     End If
                 End If
             Loop
@@ -76,7 +76,7 @@ Public Class frm_DSPCBPRO
         Do While (xmlreader.Read())
             If xmlreader.NodeType = XmlNodeType.Element Then
                 If xmlreader.Name = "fem" Then
-                    FEM = xmlreader.ReadInnerXml.ToString()
+                    FEM = xmlreader.ReadInnerXml
                 End If
             End If
         Loop

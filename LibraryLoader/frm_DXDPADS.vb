@@ -10,7 +10,7 @@ Public Class frm_DXDPADS
 
     Private Sub btn_Browse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Browse.Click
 
-        If dlgOpenDir.ShowDialog.ToString = "OK" Then
+        If dlgOpenDir.ShowDialog() = DialogResult.OK Then
 
             Dim a As String = dlgOpenDir.SelectedPath
 
@@ -213,17 +213,17 @@ Public Class frm_DXDPADS
                     If (xmlrxDX.Name = "Symbols") Then
                         ' ReadElementContentAsString moves past the element, so the next Read continues after
                         ' it.
-                        txt_symDir.Text = xmlrxDX.ReadElementContentAsString().ToString
+                        txt_symDir.Text = xmlrxDX.ReadElementContentAsString()
                     ElseIf (xmlrxDX.Name = "DataBook") Then
-                        If (xmlrxDX.ReadInnerXml().ToString = "1") Then
+                        If (xmlrxDX.ReadInnerXml() = "1") Then
                             chk_DXDB.Checked = True
                         Else
                             chk_DXDB.Checked = False
                         End If
                     ElseIf (xmlrxDX.Name = "Decals") Then
-                        cbo_PcbLib.SelectedItem = xmlrxDX.ReadElementContentAsString().ToString
+                        cbo_PcbLib.SelectedItem = xmlrxDX.ReadElementContentAsString()
                     ElseIf (xmlrxDX.Name = "Parts") Then
-                        cbo_PrtLib.SelectedItem = xmlrxDX.ReadElementContentAsString().ToString
+                        cbo_PrtLib.SelectedItem = xmlrxDX.ReadElementContentAsString()
                     End If
 
                 End If
@@ -241,7 +241,7 @@ Public Class frm_DXDPADS
 
             If xmlr.NodeType = XmlNodeType.Element Then
                 If (xmlr.Name = "fem") Then
-                    FEM = xmlr.ReadInnerXml().ToString
+                    FEM = xmlr.ReadInnerXml()
                 End If
             End If
 

@@ -44,7 +44,7 @@ Public Class frm_EAGLE
 
     Private Sub btn_Browse_Click(sender As Object, e As EventArgs) Handles btn_Browse.Click
         ' Cancelling the folder dialog leaves the current directory unchanged.
-        If dlgOpenDir.ShowDialog().ToString() = "OK" Then
+        If dlgOpenDir.ShowDialog() = DialogResult.OK Then
             Dim Dir As String = dlgOpenDir.SelectedPath
             txt_libDir.Text = Dir
         End If
@@ -180,9 +180,9 @@ Public Class frm_EAGLE
             While (readertts.Read())
                 If (readertts.NodeType = XmlNodeType.Element) Then
                     If (readertts.Name = "Directory") Then
-                        txt_libDir.Text = readertts.ReadElementContentAsString().ToString()
+                        txt_libDir.Text = readertts.ReadElementContentAsString()
                     ElseIf (readertts.Name = "ShowInstruction") Then
-                        If (readertts.ReadInnerXml().ToString() = "1") Then
+                        If (readertts.ReadInnerXml() = "1") Then
                             Chk_ShowInstruction.Checked = True
                         Else : Chk_ShowInstruction.Checked = False
                         End If
@@ -206,7 +206,7 @@ Public Class frm_EAGLE
             If (reader.NodeType = XmlNodeType.Element) Then
                 If (reader.Name = "fem") Then
                     ' The value is compared with "No" in frm_EAGLE_FormClosed.
-                    FEM = reader.ReadInnerXml().ToString()
+                    FEM = reader.ReadInnerXml()
                 End If
             End If
         End While

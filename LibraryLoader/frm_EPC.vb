@@ -55,11 +55,11 @@ Public Class frm_EPC
                     ' Option Compare Text makes these name checks, and the FEM test on close,
                     ' case-insensitive.
                     If rdr_Custom.Name = "Schematic" Then
-                        cbo_SymLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
+                        cbo_SymLib.SelectedItem = rdr_Custom.ReadElementContentAsString
                     ElseIf rdr_Custom.Name = "PCB" Then
-                        cbo_PcbLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
+                        cbo_PcbLib.SelectedItem = rdr_Custom.ReadElementContentAsString
                     ElseIf rdr_Custom.Name = "Components" Then
-                        cbo_PrtLib.SelectedItem = rdr_Custom.ReadElementContentAsString.ToString
+                        cbo_PrtLib.SelectedItem = rdr_Custom.ReadElementContentAsString
                     End If
                 End If
             Loop
@@ -72,7 +72,7 @@ Public Class frm_EPC
         Do While rdr_FEM.Read()
             If rdr_FEM.NodeType = XmlNodeType.Element Then
                 If rdr_FEM.Name = "fem" Then
-                    FEM = rdr_FEM.ReadInnerXml.ToString
+                    FEM = rdr_FEM.ReadInnerXml
                 End If
             End If
         Loop

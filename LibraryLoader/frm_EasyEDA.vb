@@ -30,7 +30,7 @@ Public Class frm_EasyEDA
                 If wwwreader.NodeType = XmlNodeType.Element Then
                     If wwwreader.Name = "ShowInstruction" Then
                         ' Only an exact "1" checks the box; any other text unchecks it.
-                        If wwwreader.ReadInnerXml.ToString = "1" Then
+                        If wwwreader.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
@@ -46,7 +46,7 @@ Public Class frm_EasyEDA
                 ' Option Compare Text makes these name tests case-insensitive. If several fem
                 ' elements exist, the last one read wins.
                 If FEMreader.Name = "fem" Then
-                    FEM = FEMreader.ReadInnerXml.ToString
+                    FEM = FEMreader.ReadInnerXml
                 End If
             End If
         Loop

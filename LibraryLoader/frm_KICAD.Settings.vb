@@ -13,9 +13,9 @@ Partial Public Class frm_KICAD
             Do While (xmlFile.Read())
                 If xmlFile.NodeType = XmlNodeType.Element Then
                     If xmlFile.Name = "Directory" Then
-                        txt_libDir.Text = xmlFile.ReadElementContentAsString.ToString
+                        txt_libDir.Text = xmlFile.ReadElementContentAsString
                     ElseIf xmlFile.Name = "ShowInstruction" Then
-                        If xmlFile.ReadInnerXml.ToString = "1" Then
+                        If xmlFile.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
@@ -32,7 +32,7 @@ Partial Public Class frm_KICAD
         Do While (ll.Read())
             If ll.NodeType = XmlNodeType.Element Then
                 If ll.Name = "fem" Then
-                    FEM = ll.ReadInnerXml.ToString
+                    FEM = ll.ReadInnerXml
                 End If
             End If
         Loop

@@ -319,7 +319,7 @@ Partial Public Class frm_KICAD
         ' The DialogResult is compared by its name, and Option Compare Text makes that
         ' case-insensitive. On Cancel nothing below runs, so libDir and every status box keep
         ' their earlier values.
-        If dlgOpenDir.ShowDialog().ToString = "OK" Then
+        If dlgOpenDir.ShowDialog() = DialogResult.OK Then
             libDir = dlgOpenDir.SelectedPath
             txt_libDir.Text = libDir
 

@@ -126,15 +126,15 @@ Public Class frm_PADS
             While (xmlSructure.Read())
                 If xmlSructure.NodeType = XmlNodeType.Element Then
                     If xmlSructure.Name = "Logic" Then
-                        cbo_SymLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
+                        cbo_SymLib.SelectedItem = xmlSructure.ReadElementContentAsString()
                     ElseIf xmlSructure.Name = "Decals" Then
-                        cbo_PcbLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
+                        cbo_PcbLib.SelectedItem = xmlSructure.ReadElementContentAsString()
                     ElseIf xmlSructure.Name = "Parts" Then
-                        cbo_PrtLib.SelectedItem = xmlSructure.ReadElementContentAsString().ToString()
+                        cbo_PrtLib.SelectedItem = xmlSructure.ReadElementContentAsString()
                     ElseIf xmlSructure.Name = "SuppressOverwrite" Then
                         ' "1" is the only value that means checked, matching what btn_OK_Click
                         ' writes.
-                        If xmlSructure.ReadInnerXml().ToString() = "1" Then
+                        If xmlSructure.ReadInnerXml() = "1" Then
                             chk_SuppressOverwrite.Checked = True
                         Else
                             chk_SuppressOverwrite.Checked = False
@@ -149,7 +149,7 @@ Public Class frm_PADS
         While (xmlSettings.Read())
             If xmlSettings.NodeType = XmlNodeType.Element Then
                 If xmlSettings.Name = "fem" Then
-                    FEM = xmlSettings.ReadInnerXml().ToString()
+                    FEM = xmlSettings.ReadInnerXml()
                 End If
 
             End If

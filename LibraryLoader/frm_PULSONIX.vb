@@ -40,22 +40,22 @@ Public Class frm_PULSONIX
             While (reader11.Read())
                 If reader11.NodeType = XmlNodeType.Element Then
                     If reader11.Name = "Schematic" Then
-                        Sch = reader11.ReadElementContentAsString.ToString
+                        Sch = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "PCB" Then
-                        Pcb = reader11.ReadElementContentAsString.ToString
+                        Pcb = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "Components" Then
-                        Comp = reader11.ReadElementContentAsString.ToString
+                        Comp = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "Version" Then
-                        Ver = reader11.ReadElementContentAsString.ToString
+                        Ver = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "ShowInstruction" Then
                         ' Any value other than "1" unchecks the box.
-                        If reader11.ReadInnerXml.ToString = "1" Then
+                        If reader11.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf reader11.Name = "StepDirectory" Then
-                        Step_Path = reader11.ReadElementContentAsString.ToString
+                        Step_Path = reader11.ReadElementContentAsString
                     End If
                 End If
             End While
@@ -66,7 +66,7 @@ Public Class frm_PULSONIX
         While (reader22.Read())
             If reader22.NodeType = XmlNodeType.Element Then
                 If reader22.Name = "fem" Then
-                    FEM = reader22.ReadInnerXml.ToString
+                    FEM = reader22.ReadInnerXml
                 End If
             End If
         End While
@@ -242,19 +242,19 @@ loaderror2:
             While (reader11.Read())
                 If reader11.NodeType = XmlNodeType.Element Then
                     If reader11.Name = "Schematic" Then
-                        Sch = reader11.ReadElementContentAsString.ToString
+                        Sch = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "PCB" Then
-                        Pcb = reader11.ReadElementContentAsString.ToString
+                        Pcb = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "Components" Then
-                        Comp = reader11.ReadElementContentAsString.ToString
+                        Comp = reader11.ReadElementContentAsString
                     ElseIf reader11.Name = "ShowInstruction" Then
-                        If reader11.ReadInnerXml.ToString = "1" Then
+                        If reader11.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
                         End If
                     ElseIf reader11.Name = "StepDirectory" Then
-                        cbo_STEP.SelectedItem = reader11.ReadElementContentAsString.ToString
+                        cbo_STEP.SelectedItem = reader11.ReadElementContentAsString
                     End If
                 End If
             End While

@@ -38,7 +38,7 @@ Public Class frm_Proteus
             Dim reader As XmlReader = New XmlTextReader(Application.UserAppDataPath + "\..\Proteus.xml")
             While (reader.Read())
                 If reader.NodeType = XmlNodeType.Element AndAlso reader.Name = "ShowInstruction" Then
-                    Chk_ShowInstruction.Checked = (reader.ReadInnerXml().ToString() = "1")
+                    Chk_ShowInstruction.Checked = (reader.ReadInnerXml() = "1")
                 End If
             End While
             reader.Close()
@@ -47,7 +47,7 @@ Public Class frm_Proteus
         Dim LlReader As XmlReader = New XmlTextReader(Application.UserAppDataPath + "\..\LibraryLoader.xml")
         While (LlReader.Read())
             If LlReader.NodeType = XmlNodeType.Element AndAlso LlReader.Name = "fem" Then
-                FEM = LlReader.ReadInnerXml().ToString()
+                FEM = LlReader.ReadInnerXml()
             End If
         End While
         LlReader.Close()

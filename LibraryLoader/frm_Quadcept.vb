@@ -54,7 +54,7 @@ Public Class frm_Quadcept
                     If reader.Name = "ShowInstruction" Then
                         ' Any other text, including an empty element, unchecks the box. If
                         ' Quadcept.xml is missing, the box keeps its designer default of checked.
-                        If reader.ReadInnerXml().ToString() = "1" Then
+                        If reader.ReadInnerXml() = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
@@ -72,7 +72,7 @@ Public Class frm_Quadcept
             If LlReader.NodeType = XmlNodeType.Element Then
                 If LlReader.Name = "fem" Then
                     ' When the file holds several fem elements, the last one wins.
-                    FEM = LlReader.ReadInnerXml().ToString()
+                    FEM = LlReader.ReadInnerXml()
                 End If
             End If
         End While

@@ -98,16 +98,16 @@ Public Class frm_Register
                 Select Case reader.NodeType
                     Case XmlNodeType.Element
                         If reader.Name = "toolDialog" Then
-                            Dim toolDialog As String = reader.ReadElementContentAsString.ToString
+                            Dim toolDialog As String = reader.ReadElementContentAsString
                         End If
                         If reader.Name = "DownloadsFolder" Then
-                            Dim watchFolder As String = reader.ReadElementContentAsString.ToString
+                            Dim watchFolder As String = reader.ReadElementContentAsString
                         End If
                         If reader.Name = "YourEcadTool" Then
-                            ecadTool = reader.ReadElementContentAsString.ToString
+                            ecadTool = reader.ReadElementContentAsString
                         End If
                         If reader.Name = "userID" Then
-                            userID = reader.ReadElementContentAsString.ToString
+                            userID = reader.ReadElementContentAsString
                         End If
                 End Select
             End While
@@ -499,46 +499,46 @@ ConnectionError:
             Select Case reader.NodeType
                 Case XmlNodeType.Element
                     If reader.Name = "userID" Then
-                        userID = reader.ReadElementContentAsString.ToString
+                        userID = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "title" Then
-                        title = reader.ReadElementContentAsString.ToString
+                        title = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "firstName" Then
-                        firstName = reader.ReadElementContentAsString.ToString
+                        firstName = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "lastName" Then
-                        lastName = reader.ReadElementContentAsString.ToString
+                        lastName = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "jobRole" Then
-                        jobRole = reader.ReadElementContentAsString.ToString
+                        jobRole = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "emailAddress" Then
-                        emailAddress = reader.ReadElementContentAsString.ToString
+                        emailAddress = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "password" Then
-                        password = reader.ReadElementContentAsString.ToString
+                        password = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "publicAlias" Then
-                        publicAlias = reader.ReadElementContentAsString.ToString
+                        publicAlias = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "YourEcadTool" Then
-                        ecadTool = reader.ReadElementContentAsString.ToString
+                        ecadTool = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "webPrefix" Then
-                        WSP = reader.ReadElementContentAsString.ToString
+                        WSP = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "country" Then
-                        country = reader.ReadElementContentAsString.ToString
+                        country = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "company" Then
-                        company = reader.ReadElementContentAsString.ToString
+                        company = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "state" Then
-                        state = reader.ReadElementContentAsString.ToString
+                        state = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "town" Then
-                        town = reader.ReadElementContentAsString.ToString
+                        town = reader.ReadElementContentAsString
                     End If
             End Select
         End While

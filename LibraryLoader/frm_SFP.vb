@@ -63,7 +63,7 @@ Public Class frm_SFP
                 If LlReader.Name = "sfp" Then
                     ' The sfp text must be an integer from 0 to 2 to fit the three combo items.
                     ' Anything else throws.
-                    Dim sfp_sel As Integer = LlReader.ReadInnerXml().ToString()
+                    Dim sfp_sel As Integer = LlReader.ReadInnerXml()
                     cbo_SFP.SelectedIndex = sfp_sel
                 End If
             End If

@@ -84,7 +84,7 @@ Public Class frm_SWPCB
                             Case "ShowInstruction"
                                 ' ReadInnerXml moves the reader past this element's end tag, so
                                 ' the loop carries on after it.
-                                If (settings_reader.ReadInnerXml.ToString = "1") Then
+                                If (settings_reader.ReadInnerXml = "1") Then
                                     Chk_ShowInstruction.Checked = True
                                 Else
                                     Chk_ShowInstruction.Checked = False
@@ -103,7 +103,7 @@ Public Class frm_SWPCB
                 Case XmlNodeType.Element
                     Select Case settings_reader.Name
                         Case "fem"
-                            FEM = settings_reader.ReadInnerXml.ToString
+                            FEM = settings_reader.ReadInnerXml
                     End Select
             End Select
         End While

@@ -85,7 +85,7 @@ Public Class frm_TARGET
                         If Rdr2.Name = "Category" Then
 
 
-                            sCat = Rdr2.ReadElementContentAsString.ToString
+                            sCat = Rdr2.ReadElementContentAsString
 
                             If cbo_Cat.Items.Count > 0 Then
                                 cbo_Cat.SelectedText = sCat
@@ -99,7 +99,7 @@ Public Class frm_TARGET
 
                         ElseIf Rdr2.Name = "Sub-Category" Then
 
-                            sSCat = Rdr2.ReadElementContentAsString.ToString
+                            sSCat = Rdr2.ReadElementContentAsString
 
                             If cbo_SubCat.Items.Count > 0 Then
 
@@ -118,7 +118,7 @@ Public Class frm_TARGET
 
                         ElseIf Rdr2.Name = "Component_Type_Id" Then
 
-                            sCTID = Rdr2.ReadElementContentAsString.ToString
+                            sCTID = Rdr2.ReadElementContentAsString
 
                             If cbo_CTID.Items.Count > 0 Then
                                 cbo_CTID.SelectedText = sCTID
@@ -141,7 +141,7 @@ Public Class frm_TARGET
             Select Case RLibraryLoader.NodeType
                 Case XmlNodeType.Element
                     If RLibraryLoader.Name = "fem" Then
-                        FEM = RLibraryLoader.ReadInnerXml.ToString
+                        FEM = RLibraryLoader.ReadInnerXml
                     End If
             End Select
         End While

@@ -96,13 +96,13 @@ Public Class frm_XPEDITION
                             Case "Databook"
                                 ' ReadInnerXml advances past the end tag, and the next Read
                                 ' continues from there.
-                                If (settings_reader.ReadInnerXml.ToString = "1") Then
+                                If (settings_reader.ReadInnerXml = "1") Then
                                     chk_DXDB.Checked = True
                                 Else
                                     chk_DXDB.Checked = False
                                 End If
                             Case "ShowInstruction"
-                                If (settings_reader.ReadInnerXml.ToString = "1") Then
+                                If (settings_reader.ReadInnerXml = "1") Then
                                     Chk_ShowInstruction.Checked = True
                                 Else
                                     Chk_ShowInstruction.Checked = False
@@ -122,7 +122,7 @@ Public Class frm_XPEDITION
                     Select Case settings_reader.Name
                         Case "fem"
                             ' A repeated "fem" element overwrites the earlier one.
-                            FEM = settings_reader.ReadInnerXml.ToString
+                            FEM = settings_reader.ReadInnerXml
                     End Select
             End Select
         End While

@@ -30,7 +30,7 @@ Public Class frm_XPEDITION2
                 If reader.NodeType = XmlNodeType.Element Then
                     ' Option Compare Text makes these name checks case-insensitive.
                     If reader.Name = "CentralLibrary" Then
-                        txt_centralLib.Text = reader.ReadElementContentAsString.ToString()
+                        txt_centralLib.Text = reader.ReadElementContentAsString
                         ' This keeps the path up to and including the last backslash, so folder
                         ' names are appended directly. For example, C:\Libs\Central.lmc gives
                         ' C:\Libs\ and then C:\Libs\SymbolLibs.
@@ -54,25 +54,25 @@ Public Class frm_XPEDITION2
                             cbo_Prt.Items.Add(Path.GetFileNameWithoutExtension(foundFile))
                         Next
                     ElseIf reader.Name = "bin" Then
-                        txt_bin.Text = reader.ReadElementContentAsString.ToString()
+                        txt_bin.Text = reader.ReadElementContentAsString
                     ElseIf reader.Name = "SymbolsPartition" Then
                         ' Setting Text selects the matching listed item, which OK requires. This
                         ' works only because CentralLibrary is written before the partitions, so
                         ' the lists are already filled.
-                        cbo_Sym.Text = reader.ReadElementContentAsString.ToString()
+                        cbo_Sym.Text = reader.ReadElementContentAsString
                     ElseIf reader.Name = "CellsPartition" Then
-                        cbo_Cel.Text = reader.ReadElementContentAsString.ToString()
+                        cbo_Cel.Text = reader.ReadElementContentAsString
                     ElseIf reader.Name = "PartsPartition" Then
-                        cbo_Prt.Text = reader.ReadElementContentAsString.ToString()
+                        cbo_Prt.Text = reader.ReadElementContentAsString
                     ElseIf reader.Name = "Databook" Then
                         ' Only "1" checks the box; any other value, including empty, unchecks it.
-                        If reader.ReadInnerXml.ToString = "1" Then
+                        If reader.ReadInnerXml = "1" Then
                             chk_DXDB.Checked = True
                         Else
                             chk_DXDB.Checked = False
                         End If
                     ElseIf reader.Name = "ShowInstruction" Then
-                        If reader.ReadInnerXml.ToString = "1" Then
+                        If reader.ReadInnerXml = "1" Then
                             Chk_ShowInstruction.Checked = True
                         Else
                             Chk_ShowInstruction.Checked = False
@@ -89,7 +89,7 @@ Public Class frm_XPEDITION2
         Do While (xmlReader.Read())
             If (xmlReader.NodeType = XmlNodeType.Element) Then
                 If xmlReader.Name = "fem" Then
-                    FEM = xmlReader.ReadInnerXml.ToString()
+                    FEM = xmlReader.ReadInnerXml
                 End If
             End If
         Loop
