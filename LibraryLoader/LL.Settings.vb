@@ -106,8 +106,8 @@ Partial Public Class LL
         ElseIf cbo_EcadTool.Text = "SOLIDWORKS PCB" Then
             frm_SWPCB.ShowDialog()
         ElseIf cbo_EcadTool.Text = "xDX Designer/PADS Layout (Netlist)" Then
-            Dim PADS_Layout_KEY0 As RegistryKey = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False)
-            If PADS_Layout_KEY0 Is Nothing Then
+            Dim PADS_Layout As RegistryKey = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False)
+            If PADS_Layout Is Nothing Then
                 clsTopMostMessageBox.Show("ObraTro - Library Loader",
                                    "PADS Layout does not appear to be installed." & vbNewLine & vbNewLine &
                                    "Please install PADS Layout, and try again.",
@@ -179,7 +179,7 @@ Partial Public Class LL
 
     Sub UpdateXML()
         Dim userid, title, firstname, lastname, jobrole, emailAddress, password, publicalias As String
-        Dim toolDialog, webPrefix, SamacCountry, company As String
+        Dim toolDialog, webPrefix, country, company As String
         Dim fem, sfp As String
         Dim state, town As String
 
@@ -209,19 +209,18 @@ Partial Public Class LL
         toolDialog = "No"
 
 
-        ' The integer 0 is converted implicitly, so the string "0" is written when the file has no
-        ' webPrefix element. sfp works the same way.
-        webPrefix = 0
+        ' "0" is written when the file has no webPrefix element. sfp works the same way.
+        webPrefix = "0"
 
 
-        SamacCountry = Nothing
+        country = Nothing
 
 
         company = Nothing
         fem = "No"
 
 
-        sfp = 0
+        sfp = "0"
 
 
         state = Nothing
@@ -283,7 +282,7 @@ Partial Public Class LL
                     End If
 
                     If mXmlReader.Name = "country" Then
-                        SamacCountry = mXmlReader.ReadElementContentAsString
+                        country = mXmlReader.ReadElementContentAsString
                     End If
 
                     If mXmlReader.Name = "company" Then
@@ -320,14 +319,14 @@ Partial Public Class LL
         ' the reader also releases its hold on the same path.
         oXmlTW = XmlWriter.Create(Application.UserAppDataPath & "\..\LibraryLoader.xml", oSettings)
 
-        Dim CurrentSoftwareNode As String
+        Dim autoStart As String
         ' AutoStart reflects only whether a Run value named after the product exists. That same
         ' value name is set and deleted by the startup menu item.
         Dim Runatstartup = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True).GetValue(Application.ProductName)
         If Runatstartup Is Nothing Then
-            CurrentSoftwareNode = "False"
+            autoStart = "False"
         Else
-            CurrentSoftwareNode = "True"
+            autoStart = "True"
         End If
 
         oXmlTW.WriteComment("Library Loader")
@@ -339,7 +338,7 @@ Partial Public Class LL
         oXmlTW.WriteString(cbo_EcadTool.SelectedItem)
         oXmlTW.WriteEndElement()
         oXmlTW.WriteStartElement("AutoStart")
-        oXmlTW.WriteString(CurrentSoftwareNode)
+        oXmlTW.WriteString(autoStart)
         oXmlTW.WriteEndElement()
         oXmlTW.WriteStartElement("userID")
         oXmlTW.WriteString(userid)
@@ -372,7 +371,7 @@ Partial Public Class LL
         oXmlTW.WriteString(webPrefix)
         oXmlTW.WriteEndElement()
         oXmlTW.WriteStartElement("country")
-        oXmlTW.WriteString(SamacCountry)
+        oXmlTW.WriteString(country)
         oXmlTW.WriteEndElement()
         oXmlTW.WriteStartElement("company")
         oXmlTW.WriteString(company)

@@ -57,10 +57,10 @@ Partial Public Class LL
 
     ''' <summary>
     ''' Any failure from here on, including an HTTP error status (GetResponse throws on those) or a
-    ''' failed file write, jumps to L0 and opens the part's portal page instead.
+    ''' failed file write, jumps to OpenPartPage and opens the part's portal page instead.
     ''' </summary>
     Sub GetLibZip(ByVal url As String, ByVal partID As String, ByVal username As String, ByVal password As String, ByVal path As String, ByVal webPrefix As String, ByVal epwMAN As String, ByVal epwMPN As String, ByVal epwPNA As String, ByVal LLver As String)
-        On Error GoTo L0
+        On Error GoTo OpenPartPage
         ' partID is appended to url as is, so url must already end with the separator or query key
         ' it needs.
         Dim webReq As HttpWebRequest = CType(WebRequest.Create(url & partID), HttpWebRequest)
@@ -100,7 +100,7 @@ Partial Public Class LL
             End If
         End If
         Exit Sub
-L0:
+OpenPartPage:
         ' "0" is the settings default meaning no prefix, so it is handled the same as Nothing.
         If webPrefix = Nothing Or webPrefix = "0" Then
             Process.Start("https://ecadportal.example/part.php?partID=" & partID)

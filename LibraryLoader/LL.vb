@@ -239,9 +239,9 @@ Partial Public Class LL
             End If
 
             If Not System.IO.File.Exists(Application.UserAppDataPath + "\..\DSPCB.xml") Then
-                ' Any error from here on jumps to L0 and skips writing DSPCB.xml, so this block
-                ' runs again on the next start.
-                On Error GoTo L0
+                ' Any error from here on jumps to ShowRegistration and skips writing DSPCB.xml, so
+                ' this block runs again on the next start.
+                On Error GoTo ShowRegistration
                 Dim dspcbApplication As Object = CreateObject("dspcb.application")
                 dspcbApplication.SetUserCtrl()
                 System.Runtime.InteropServices.Marshal.FinalReleaseComObject(dspcbApplication)
@@ -278,7 +278,7 @@ Partial Public Class LL
                 writer.Close()
             End If
 
-L0:
+ShowRegistration:
             If llVer <> Nothing Then
                 Dim updateFrm = New frm_Register With {.WSP = WSP, .partID = partID}
                 updateFrm.ShowDialog()

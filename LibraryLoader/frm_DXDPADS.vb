@@ -12,21 +12,21 @@ Public Class frm_DXDPADS
 
         If dlgOpenDir.ShowDialog() = DialogResult.OK Then
 
-            Dim a As String = dlgOpenDir.SelectedPath
+            Dim selectedPath As String = dlgOpenDir.SelectedPath
 
             ' Mid from Len-3 takes the last four characters, so "C:\lib\sym" (10 chars) gives
             ' "\sym". Option Compare Text makes "\SYM" match too, and such a folder is used as it
             ' is.
-            If Len(a) > 3 AndAlso Mid(a, Len(a) - 3) = "\sym" Then
-                txt_symDir.Text = a
+            If Len(selectedPath) > 3 AndAlso Mid(selectedPath, Len(selectedPath) - 3) = "\sym" Then
+                txt_symDir.Text = selectedPath
                 Exit Sub
             End If
 
-            If System.IO.Directory.Exists(a & "\sym") = False Then
-                System.IO.Directory.CreateDirectory(a & "\sym")
+            If System.IO.Directory.Exists(selectedPath & "\sym") = False Then
+                System.IO.Directory.CreateDirectory(selectedPath & "\sym")
             End If
 
-            txt_symDir.Text = a & "\sym"
+            txt_symDir.Text = selectedPath & "\sym"
 
         End If
 
@@ -101,19 +101,19 @@ Public Class frm_DXDPADS
 
     Private Sub frm_DXDPADS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim a As String
-        Dim b As Integer
+        Dim padsPath As String
+        Dim quoteEnd As Integer
 
         Dim Temp As String, result As Integer, desired As String
         Dim tmppath As String
 
         ' Get the path and variable for xDX
-        a = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False).GetValue("")
+        padsPath = Registry.ClassesRoot.OpenSubKey("PowerPCB.Design\shell\open\command", False).GetValue("")
         ' Drops the last five characters of the registered open command. The rest is the path that
         ' is started below.
-        a = Mid(a, 1, Len(a) - 5)
-        result = InStr(a, "SDD_HOME", CompareMethod.Text)
-        Temp = a
+        padsPath = Mid(padsPath, 1, Len(padsPath) - 5)
+        result = InStr(padsPath, "SDD_HOME", CompareMethod.Text)
+        Temp = padsPath
         ' "SDD_HOME" is 8 characters, so result + 7 ends on its last letter. If it starts at
         ' position 4, the first 11 characters are kept.
         desired = Mid(Temp, 1, result + 7)
@@ -122,7 +122,7 @@ Public Class frm_DXDPADS
             ' xDX is running
         Else
 
-            Process.Start(a)
+            Process.Start(padsPath)
 
         End If
 
@@ -166,11 +166,11 @@ Public Class frm_DXDPADS
                         Else
 
                             str_temp = InStr(1, str, Chr(34), CompareMethod.Text)
-                            b = InStr(str_temp + 1, str, Chr(34), CompareMethod.Text)
+                            quoteEnd = InStr(str_temp + 1, str, Chr(34), CompareMethod.Text)
 
                             ' The name lies between the first two double quotes. With quotes at 6
                             ' and 10, 10 - 6 - 1 = 3 characters are taken.
-                            fname = Mid(str, str_temp + 1, (b - str_temp - 1))
+                            fname = Mid(str, str_temp + 1, (quoteEnd - str_temp - 1))
                             str_list = str_list & ":" & fname
                             cbo_PcbLib.Items.Add(fname)
                             cbo_PrtLib.Items.Add(fname)

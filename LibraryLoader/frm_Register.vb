@@ -593,14 +593,14 @@ ConnectionError:
         cbo_Town.Items.Clear()
         CountryCode = Microsoft.VisualBasic.Right(Country, 2) ' to use in registration
         Dim Place As String
-        Dim Quote1 As Integer
+        Dim Comma As Integer
         Dim Code As String
         Dim Places() As String = Split(WRequest("https://partsearch.example/placesList.php?fetch=States&locatedIn=" & CountryCode & "&format=CSV", "GET", ""), Chr(10))
         For Each State As String In Places
             If State <> Nothing Then
-                Quote1 = InStr(State, ",")
-                Code = Mid(State, 2, Quote1 - 2)
-                Place = Mid(State, Quote1 + 1)
+                Comma = InStr(State, ",")
+                Code = Mid(State, 2, Comma - 2)
+                Place = Mid(State, Comma + 1)
                 If Mid(Place, 1, 1) = Chr(34) Then
                     Place = Mid(Place, 2, Len(Place) - 2)
                 End If
@@ -715,14 +715,14 @@ ConnectionError:
         cbo_TownCode.Items.Clear()
         cbo_Town.Items.Clear()
         Dim Place As String
-        Dim Quote2 As Integer
+        Dim Comma As Integer
         Dim Code As String
         Dim Places() As String = Split(WRequest("https://partsearch.example/placesList.php?fetch=Towns&locatedIn=" & CountryCode & "&state=" & StateCode & "&format=CSV", "GET", ""), Chr(10))
         For Each Town As String In Places
             If Town <> Nothing Then
-                Quote2 = InStr(Town, ",")
-                Code = Mid(Town, 2, Quote2 - 2)
-                Place = Mid(Town, Quote2 + 1)
+                Comma = InStr(Town, ",")
+                Code = Mid(Town, 2, Comma - 2)
+                Place = Mid(Town, Comma + 1)
                 If Mid(Place, 1, 1) = Chr(34) Then
                     Place = Mid(Place, 2, Len(Place) - 2)
                 End If

@@ -28,11 +28,11 @@ Public Class frm_TARGET
 
         Dim TARGET As String
         Dim TARGET32 As String
-        Dim AOD = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001file\Shell\open\command\", False)
+        Dim openCommand = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001file\Shell\open\command\", False)
         ' LL's Settings opens this dialog when either file type is registered.
-        If AOD Is Nothing Then AOD = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001_auto_file\shell\open\command\", False)
+        If openCommand Is Nothing Then openCommand = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("T3001_auto_file\shell\open\command\", False)
 
-        TARGET = AOD.GetValue("")
+        TARGET = openCommand.GetValue("")
 
         ' Drops the last five characters of the registry open command to get the program path. For
         ' example, a command ending in a space plus "%1" in quotes loses exactly those five
@@ -44,12 +44,10 @@ Public Class frm_TARGET
             System.Diagnostics.Process.Start(TARGET32)
         End If
 
-        Dim Result As MsgBoxResult
-        ' Show returns a DialogResult, and DialogResult.Yes and MsgBoxResult.Yes share the value
-        ' 6, so the comparison below holds.
+        Dim Result As DialogResult
         Result = clsTopMostMessageBox.Show("ObraTro - Library Loader", "Are you running TARGET V20 or later?  If so, Library Loader will no longer work." & vbCrLf & vbCrLf & "Answering Yes will take you to a web page explaining how you can now download components directly from within TARGET 3001!", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-        If Result = (MsgBoxResult.Yes) Then
+        If Result = DialogResult.Yes Then
 
             System.Diagnostics.Process.Start("https://server.ibfriedrich.com/wiki/ibfwikien/index.php?title=Obratro")
             ' Close does not end this method, so it returns here; the clipboard is left alone.
