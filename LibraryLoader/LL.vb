@@ -320,13 +320,12 @@ ShowRegistration:
         End Try
     End Function
     Public Function PostModelExported(brand As String, partID As String, userID As String, schematicTool As Integer, layoutTool As Integer, llVer As String)
-        Dim result As String = dspcbLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication("https://" + brand & "partsportal.example/r/a.php?" & "p=" + partID + "&" + "a=" + "4" + "&" + "uid=" + userID + "&st=" & schematicTool & "&lt=" & layoutTool, "YOUR_API_USER", "YOUR_API_PASSWORD", llVer)
+        dspcbLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication("https://" & brand & "partsportal.example/r/a.php?p=" & partID & "&a=4&uid=" & userID & "&st=" & schematicTool & "&lt=" & layoutTool, "YOUR_API_USER", "YOUR_API_PASSWORD", llVer)
 
     End Function
     Public Function getVersionInfo(version As String) As String
         Try
-            Dim result As String = dspcbLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication("https://partsportal.example/q/LLversionInfo.php?version=" + version, "YOUR_API_USER", "YOUR_API_PASSWORD", version)
-            Return result
+            Return dspcbLibList.HttpPageLoader.LoadHttpPageWithBasicAuthentication("https://partsportal.example/q/LLversionInfo.php?version=" + version, "YOUR_API_USER", "YOUR_API_PASSWORD", version)
         Catch ex As Exception
             Return Nothing
         End Try
