@@ -162,7 +162,7 @@ Partial Public Class LL
         StartWatching()
         If saUserName = Nothing Then
             Dim epwFileName As String = Nothing
-            Dim WSP As String = "0"
+            Dim webPrefix As String = "0"
             Dim partID As String
             partID = Nothing
             Dim ProductVersion As String
@@ -208,7 +208,7 @@ Partial Public Class LL
 
                 Dim strFile() As String = {}
                 ' If the archive holds several .epw entries, only the last one extracted is read
-                ' here; with none, WSP stays "0".
+                ' here; with none, webPrefix stays "0".
                 If epwFileName <> Nothing Then strFile = System.IO.File.ReadAllLines(epwFileName)
                 Dim sLen As Integer
                 Dim x As Integer
@@ -218,7 +218,7 @@ Partial Public Class LL
                     ' last matching line wins, and Mid drops the first two characters wherever
                     ' "w=" sits, so "w=uk" gives "uk".
                     If InStr(strFile(x), "w=") <> 0 Then
-                        WSP = Mid(strFile(x), 3)
+                        webPrefix = Mid(strFile(x), 3)
                     End If
                 Next
                 ' The extracted .epw is only needed for its "w=" value and is deleted once read.
@@ -230,8 +230,8 @@ Partial Public Class LL
                 ReadingLL1.Load(Application.UserAppDataPath + "\..\LibraryLoader.xml")
                 ' The node is picked by position, not by name. Index 12 is the thirteenth child
                 ' under Settings, and comments count as children. Adding, removing or reordering
-                ' any earlier element changes which setting receives WSP.
-                ReadingLL1.SelectSingleNode("/Settings").ChildNodes(12).InnerText = WSP
+                ' any earlier element changes which setting receives webPrefix.
+                ReadingLL1.SelectSingleNode("/Settings").ChildNodes(12).InnerText = webPrefix
                 Dim xmlw_LL1 As New XmlTextWriter(Application.UserAppDataPath + "\..\LibraryLoader.xml", System.Text.Encoding.UTF8)
                 xmlw_LL1.Formatting = Formatting.Indented
                 ReadingLL1.WriteContentTo(xmlw_LL1)
@@ -280,16 +280,16 @@ Partial Public Class LL
 
 ShowRegistration:
             If llVer <> Nothing Then
-                Dim updateFrm = New frm_Register With {.WSP = WSP, .partID = partID}
+                Dim updateFrm = New frm_Register With {.WebPrefix = webPrefix, .partID = partID}
                 updateFrm.ShowDialog()
             Else
                 Dim updateFrmlnk = New frm_WebRegister
-                If WSP = "0" Then
+                If webPrefix = "0" Then
                     updateFrmlnk.WebAddress = "https://partsportal.example/register.php?f=ll"
                 Else
-                    ' WSP becomes the host prefix here. "0" is the value left when no "w=" line
+                    ' webPrefix becomes the host prefix here. "0" is the value left when no "w=" line
                     ' was found, and it selects the bare host.
-                    updateFrmlnk.WebAddress = "https://" + WSP + ".partsportal.example/register.php?f=ll"
+                    updateFrmlnk.WebAddress = "https://" + webPrefix + ".partsportal.example/register.php?f=ll"
                 End If
                 updateFrmlnk.ShowDialog()
             End If

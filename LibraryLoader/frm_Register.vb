@@ -14,7 +14,7 @@ Public Class frm_Register
     Dim invalid As Boolean = False
     Dim userID As String = Nothing
     Dim validation As String = Nothing
-    Public Property WSP As String
+    Public Property WebPrefix As String
     Public Property partID As String
     Public Property epwMAN As String
     Public Property epwMPN As String
@@ -139,7 +139,7 @@ Public Class frm_Register
             schematicTool = toolIds(0)
             layoutTool = toolIds(1)
             If partID <> Nothing Then
-                processEPW(partID, txt_Email.Text, txt_Password.Text, schematicTool, layoutTool, WSP)
+                processEPW(partID, txt_Email.Text, txt_Password.Text, schematicTool, layoutTool, WebPrefix)
             End If
         End If
     End Sub
@@ -324,10 +324,10 @@ PartIDProblem:
             Dim schematicTool As String = toolIds(0)
             Dim layoutTool As String = toolIds(1)
             Console.WriteLine(StateCode & " - " & TownCode)
-            If WSP = "0" Then
+            If WebPrefix = "0" Then
                 result = Register(cbo_Title.Text, txt_FirstName.Text, txt_LastName.Text, cbo_JobRole.Text, txt_Email.Text, txt_PublicAlias.Text, txt_Password.Text, Nothing, Country, StateCode, TownCode, txt_Company.Text, schematicTool, layoutTool)
             Else
-                result = Register(cbo_Title.Text, txt_FirstName.Text, txt_LastName.Text, cbo_JobRole.Text, txt_Email.Text, txt_PublicAlias.Text, txt_Password.Text, WSP & ".", Country, StateCode, TownCode, txt_Company.Text, schematicTool, layoutTool)
+                result = Register(cbo_Title.Text, txt_FirstName.Text, txt_LastName.Text, cbo_JobRole.Text, txt_Email.Text, txt_PublicAlias.Text, txt_Password.Text, WebPrefix & ".", Country, StateCode, TownCode, txt_Company.Text, schematicTool, layoutTool)
             End If
             result = Replace(result, Chr(10), Nothing)
             If Mid(result, 1, 9) = "Success: " Then
@@ -349,7 +349,7 @@ PartIDProblem:
                     LL.lbl_Email.Text = "User Name: " & txt_Email.Text ' was in login now in register
                     menuStrip.ChildNodes(9).InnerText = txt_Password.Text
                     menuStrip.ChildNodes(10).InnerText = txt_PublicAlias.Text
-                    menuStrip.ChildNodes(12).InnerText = WSP
+                    menuStrip.ChildNodes(12).InnerText = WebPrefix
                     menuStrip.ChildNodes(13).InnerText = cbo_Country.Text
                     menuStrip.ChildNodes(14).InnerText = txt_Company.Text
                     menuStrip.ChildNodes(17).InnerText = cbo_State.Text
@@ -526,7 +526,7 @@ ConnectionError:
                         ecadTool = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "webPrefix" Then
-                        WSP = reader.ReadElementContentAsString
+                        WebPrefix = reader.ReadElementContentAsString
                     End If
                     If reader.Name = "country" Then
                         country = reader.ReadElementContentAsString

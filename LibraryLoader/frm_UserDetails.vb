@@ -13,7 +13,7 @@ Public Class frm_UserDetails
     Dim userID As String = Nothing
     Dim firstName As String = Nothing
     Dim validation As String = Nothing
-    Public Property WSP As String
+    Public Property WebPrefix As String
     Public Property partID As String
     Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_OK.Click
         If Replace(txt_Email.Text, Space(1), Nothing) = Nothing Then

@@ -92,7 +92,7 @@ Public Class MainWindowTests
         AddHandler close.Tick, Sub()
                                    For Each form As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
                                        If TypeOf form Is Library_Loader.frm_Register Then
-                                           webPrefix = DirectCast(form, Library_Loader.frm_Register).WSP
+                                           webPrefix = DirectCast(form, Library_Loader.frm_Register).WebPrefix
                                            WriteMainSettings("DownloadsFolder", folder, "userID", "7")
                                        End If
                                        form.DialogResult = DialogResult.OK
