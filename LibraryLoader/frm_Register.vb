@@ -338,22 +338,22 @@ PartIDProblem:
                 Dim pubAlias As String = x(2)
                 If txt_PublicAlias.Text = pubAlias Then
                     xmlDoc.Load(Application.UserAppDataPath & "\..\LibraryLoader.xml")
-                    Dim menuStrip As XmlNode = xmlDoc.SelectSingleNode("/Settings")
-                    menuStrip.ChildNodes(1).InnerText = cbo_EcadTool.Text
-                    menuStrip.ChildNodes(3).InnerText = userID
-                    menuStrip.ChildNodes(4).InnerText = cbo_Title.Text
-                    menuStrip.ChildNodes(5).InnerText = txt_FirstName.Text
-                    menuStrip.ChildNodes(6).InnerText = txt_LastName.Text
-                    menuStrip.ChildNodes(7).InnerText = cbo_JobRole.Text
-                    menuStrip.ChildNodes(8).InnerText = txt_Email.Text
+                    Dim settingsNode As XmlNode = xmlDoc.SelectSingleNode("/Settings")
+                    settingsNode.ChildNodes(1).InnerText = cbo_EcadTool.Text
+                    settingsNode.ChildNodes(3).InnerText = userID
+                    settingsNode.ChildNodes(4).InnerText = cbo_Title.Text
+                    settingsNode.ChildNodes(5).InnerText = txt_FirstName.Text
+                    settingsNode.ChildNodes(6).InnerText = txt_LastName.Text
+                    settingsNode.ChildNodes(7).InnerText = cbo_JobRole.Text
+                    settingsNode.ChildNodes(8).InnerText = txt_Email.Text
                     LL.lbl_Email.Text = "User Name: " & txt_Email.Text ' was in login now in register
-                    menuStrip.ChildNodes(9).InnerText = txt_Password.Text
-                    menuStrip.ChildNodes(10).InnerText = txt_PublicAlias.Text
-                    menuStrip.ChildNodes(12).InnerText = WebPrefix
-                    menuStrip.ChildNodes(13).InnerText = cbo_Country.Text
-                    menuStrip.ChildNodes(14).InnerText = txt_Company.Text
-                    menuStrip.ChildNodes(17).InnerText = cbo_State.Text
-                    menuStrip.ChildNodes(18).InnerText = cbo_Town.Text
+                    settingsNode.ChildNodes(9).InnerText = txt_Password.Text
+                    settingsNode.ChildNodes(10).InnerText = txt_PublicAlias.Text
+                    settingsNode.ChildNodes(12).InnerText = WebPrefix
+                    settingsNode.ChildNodes(13).InnerText = cbo_Country.Text
+                    settingsNode.ChildNodes(14).InnerText = txt_Company.Text
+                    settingsNode.ChildNodes(17).InnerText = cbo_State.Text
+                    settingsNode.ChildNodes(18).InnerText = cbo_Town.Text
                     Dim writer As XmlTextWriter = New XmlTextWriter(Application.UserAppDataPath & "\..\LibraryLoader.xml", System.Text.Encoding.UTF8)
                     writer.Formatting = Formatting.Indented
                     xmlDoc.WriteContentTo(writer)
@@ -661,20 +661,20 @@ ConnectionError:
                 End If
 
                 xmlDoc.Load(Application.UserAppDataPath & "\..\LibraryLoader.xml")
-                Dim menuStrip As XmlNode = xmlDoc.SelectSingleNode("/Settings")
-                menuStrip.ChildNodes(1).InnerText = cbo_LoginEcadTool.Text
-                menuStrip.ChildNodes(3).InnerText = userID
-                menuStrip.ChildNodes(4).InnerText = title
-                menuStrip.ChildNodes(5).InnerText = firstName
-                menuStrip.ChildNodes(6).InnerText = lastName
-                menuStrip.ChildNodes(7).InnerText = cbo_JobRole.Items(jobRole) 'JobRole
-                menuStrip.ChildNodes(8).InnerText = txt_LoginEmail.Text
+                Dim settingsNode As XmlNode = xmlDoc.SelectSingleNode("/Settings")
+                settingsNode.ChildNodes(1).InnerText = cbo_LoginEcadTool.Text
+                settingsNode.ChildNodes(3).InnerText = userID
+                settingsNode.ChildNodes(4).InnerText = title
+                settingsNode.ChildNodes(5).InnerText = firstName
+                settingsNode.ChildNodes(6).InnerText = lastName
+                settingsNode.ChildNodes(7).InnerText = cbo_JobRole.Items(jobRole) 'JobRole
+                settingsNode.ChildNodes(8).InnerText = txt_LoginEmail.Text
                 LL.lbl_Email.Text = "User Name: " & txt_LoginEmail.Text
-                menuStrip.ChildNodes(9).InnerText = txt_LoginPassword.Text
-                menuStrip.ChildNodes(10).InnerText = publicAlias
-                menuStrip.ChildNodes(12).InnerText = webPrefix
-                menuStrip.ChildNodes(13).InnerText = country
-                menuStrip.ChildNodes(14).InnerText = company
+                settingsNode.ChildNodes(9).InnerText = txt_LoginPassword.Text
+                settingsNode.ChildNodes(10).InnerText = publicAlias
+                settingsNode.ChildNodes(12).InnerText = webPrefix
+                settingsNode.ChildNodes(13).InnerText = country
+                settingsNode.ChildNodes(14).InnerText = company
                 Dim writer As XmlTextWriter = New XmlTextWriter(Application.UserAppDataPath & "\..\LibraryLoader.xml", System.Text.Encoding.UTF8)
                 writer.Formatting = Formatting.Indented
                 xmlDoc.WriteContentTo(writer)

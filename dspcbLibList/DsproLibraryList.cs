@@ -9,19 +9,19 @@ namespace dsproLibList
         public static dspro.Application Application { get; private set; }
         public static string getlib(short libType)
         {
-            string tmp;
+            string libName;
             string strLibrary = null;
 
             Type type = Type.GetTypeFromProgID("Dspro.Application");
             Application = (dspro.Application)Activator.CreateInstance(type);
 
-            tmp = Application.GetFirstLibraryName(libType);
+            libName = Application.GetFirstLibraryName(libType);
             // An empty name ends the list.
-            while (tmp != "")
+            while (libName != "")
             {
                 // Take the part after the last backslash, skipping a trailing one.
-                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\", Math.Max(tmp.Length - 2, 0)) + 1);
-                tmp = Application.GetNextLibraryName(libType);
+                strLibrary = strLibrary + "/" + libName.Substring(libName.LastIndexOf("\\", Math.Max(libName.Length - 2, 0)) + 1);
+                libName = Application.GetNextLibraryName(libType);
             }
 
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(Application);

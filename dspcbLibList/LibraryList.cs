@@ -9,7 +9,7 @@ namespace dspcbLibList
         public static dspcb.Application Application { get; private set; }
         public static string getlib(short libType)
         {
-            string tmp;
+            string libName;
             string strLibrary =null;
 
             //图库文件
@@ -18,17 +18,17 @@ namespace dspcbLibList
             Type type = Marshal.GetTypeFromCLSID(guid);
             Application = (dspcb.Application)Activator.CreateInstance(type);
 
-            tmp = Application.GetFirstLibraryName(libType);
+            libName = Application.GetFirstLibraryName(libType);
 
             
             // An empty name ends the list.
-            while (tmp != "")
+            while (libName != "")
             { 
                 // Take the part after the last backslash; the search starts one character before
                 // the end, so a trailing backslash is skipped. "C:\Libs\a.lib" gives "a.lib"; a
                 // name without backslash stays whole.
-                strLibrary = strLibrary + "/" + tmp.Substring(tmp.LastIndexOf("\\",Math.Max(tmp.Length-2, 0))+1);
-                tmp = Application.GetNextLibraryName(libType);
+                strLibrary = strLibrary + "/" + libName.Substring(libName.LastIndexOf("\\",Math.Max(libName.Length-2, 0))+1);
+                libName = Application.GetNextLibraryName(libType);
             };
 
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(Application);
@@ -43,9 +43,9 @@ namespace dspcbLibList
             Guid guid = new Guid("F5418E19-F82F-4F31-8465-E960D11A3958");
             Type type = Marshal.GetTypeFromCLSID(guid);
             Application = (dspcb.Application)Activator.CreateInstance(type);
-            string tmp = Application.GetLastErrorString();
+            string error = Application.GetLastErrorString();
             System.Runtime.InteropServices.Marshal.FinalReleaseComObject(Application);
-            return tmp;
+            return error;
         }
     }
 }

@@ -12,20 +12,20 @@ namespace epcLibList
         public static easypc.Application EpcApplication { get; private set; }
         public static string getlib(short libType)
         {
-            string libnam;
+            string libName;
             string libs = null;
 
             EpcApplication = (easypc.Application)Activator.CreateInstance(Marshal.GetTypeFromCLSID(new Guid("30199B01-CA12-41D2-9116-21FB6B728495")));
-            libnam = EpcApplication.GetFirstLibraryName(libType);
+            libName = EpcApplication.GetFirstLibraryName(libType);
             // An empty name ends the list.
-            while (libnam != "")
+            while (libName != "")
             {
                 // Keeps only the text after the last backslash, searching from the second-to-last
                 // character so a trailing backslash is skipped. Each name is prefixed with "/", so
                 // the list starts with one extra separator.
-                libs = libs + "/" + libnam.Substring(libnam.LastIndexOf("\\", Math.Max(libnam.Length - 2, 0))+1);
+                libs = libs + "/" + libName.Substring(libName.LastIndexOf("\\", Math.Max(libName.Length - 2, 0))+1);
                 
-                libnam = EpcApplication.GetNextLibraryName(libType);
+                libName = EpcApplication.GetNextLibraryName(libType);
             }
             // Releases the COM object even if several references were handed out; nothing after
             // this may use EpcApplication.
