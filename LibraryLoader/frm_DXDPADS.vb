@@ -118,7 +118,7 @@ Public Class frm_DXDPADS
         ' position 4, the first 11 characters are kept.
         desired = Mid(Temp, 1, result + 7)
 
-        If isprocessrunnning("powerpcb") = True Then
+        If isprocessrunning("powerpcb") = True Then
             ' xDX is running
         Else
 
@@ -251,7 +251,7 @@ Public Class frm_DXDPADS
 
     End Sub
 
-    Private Function isprocessrunnning(ByVal name As String) As Boolean
+    Private Function isprocessrunning(ByVal name As String) As Boolean
         Dim prs = System.Diagnostics.Process.GetProcesses()
         For Each pr As System.Diagnostics.Process In prs
             ' StartsWith is case-sensitive and ignores Option Compare Text. Any process whose name

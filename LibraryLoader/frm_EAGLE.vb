@@ -216,7 +216,7 @@ Public Class frm_EAGLE
     ''' Matches by name prefix. String.StartsWith ignores Option Compare Text, so the match is
     ''' case-sensitive.
     ''' </summary>
-    Private Function isprocessrunnning(name As String) As Boolean
+    Private Function isprocessrunning(name As String) As Boolean
         For Each clsProcess As Process In Process.GetProcesses()
             If clsProcess.ProcessName.StartsWith(name) Then
                 Return True

@@ -92,7 +92,7 @@ Partial Public Class frm_KICAD
         writer.Close()
         Me.Close()
     End Sub
-    Private Function isprocessrunnning(ByVal name As String) As Boolean
+    Private Function isprocessrunning(ByVal name As String) As Boolean
         Dim processes() As Process
         processes = Process.GetProcesses
         For Each p As Process In processes

@@ -57,7 +57,7 @@ Public Class frm_PADS
         ' "C:\x\SDD_HOME\Programs\a.exe" has it at 6, giving Mid(…, 1, 13) = "C:\x\SDD_HOME".
         Dim SDD_HOME As String = Mid(runcommand, 1, InStr(runcommand, "SDD_HOME", CompareMethod.Text) + 7)
 
-        If Not isprocessrunnning("powerlogic") Then
+        If Not isprocessrunning("powerlogic") Then
             Process.Start(runcommand)
         End If
 
@@ -119,22 +119,22 @@ Public Class frm_PADS
         ' The parent of UserAppDataPath has no version folder, so the settings are shared across
         ' versions of the application.
         If System.IO.File.Exists(Application.UserAppDataPath & "\..\" & "PADS.xml") Then
-            Dim xmlSructure As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & "PADS.xml") With {.DtdProcessing = DtdProcessing.Ignore}
+            Dim xmlStructure As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & "PADS.xml") With {.DtdProcessing = DtdProcessing.Ignore}
 
             ' Elements are matched by name at any depth, so the nesting written by btn_OK_Click
             ' does not matter here.
-            While (xmlSructure.Read())
-                If xmlSructure.NodeType = XmlNodeType.Element Then
-                    If xmlSructure.Name = "Logic" Then
-                        cbo_SymLib.SelectedItem = xmlSructure.ReadElementContentAsString()
-                    ElseIf xmlSructure.Name = "Decals" Then
-                        cbo_PcbLib.SelectedItem = xmlSructure.ReadElementContentAsString()
-                    ElseIf xmlSructure.Name = "Parts" Then
-                        cbo_PrtLib.SelectedItem = xmlSructure.ReadElementContentAsString()
-                    ElseIf xmlSructure.Name = "SuppressOverwrite" Then
+            While (xmlStructure.Read())
+                If xmlStructure.NodeType = XmlNodeType.Element Then
+                    If xmlStructure.Name = "Logic" Then
+                        cbo_SymLib.SelectedItem = xmlStructure.ReadElementContentAsString()
+                    ElseIf xmlStructure.Name = "Decals" Then
+                        cbo_PcbLib.SelectedItem = xmlStructure.ReadElementContentAsString()
+                    ElseIf xmlStructure.Name = "Parts" Then
+                        cbo_PrtLib.SelectedItem = xmlStructure.ReadElementContentAsString()
+                    ElseIf xmlStructure.Name = "SuppressOverwrite" Then
                         ' "1" is the only value that means checked, matching what btn_OK_Click
                         ' writes.
-                        If xmlSructure.ReadInnerXml() = "1" Then
+                        If xmlStructure.ReadInnerXml() = "1" Then
                             chk_SuppressOverwrite.Checked = True
                         Else
                             chk_SuppressOverwrite.Checked = False
@@ -143,7 +143,7 @@ Public Class frm_PADS
 
                 End If
             End While
-            xmlSructure.Close()
+            xmlStructure.Close()
         End If
         Dim xmlSettings As XmlReader = New XmlTextReader(Application.UserAppDataPath & "\..\" & "LibraryLoader.xml") With {.DtdProcessing = DtdProcessing.Ignore}
         While (xmlSettings.Read())
@@ -159,7 +159,7 @@ Public Class frm_PADS
     End Sub
 
 
-    Private Function isprocessrunnning(ByVal name As String) As Boolean
+    Private Function isprocessrunning(ByVal name As String) As Boolean
         Dim procName As Process
         Dim ProcessList() As Process
         ProcessList = Process.GetProcesses

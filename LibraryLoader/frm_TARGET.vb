@@ -40,7 +40,7 @@ Public Class frm_TARGET
         ' error out of Load.
         TARGET32 = Mid(TARGET, 1, Len(TARGET) - 5)
 
-        If (isprocessrunnning("TarV") = False) Then
+        If (isprocessrunning("TarV") = False) Then
             System.Diagnostics.Process.Start(TARGET32)
         End If
 
@@ -147,7 +147,7 @@ Public Class frm_TARGET
 
     End Sub
 
-    Private Function isprocessrunnning(name As String) As Boolean
+    Private Function isprocessrunning(name As String) As Boolean
         Dim procs As Process() = System.Diagnostics.Process.GetProcesses()
 
         ' Any process whose name starts with the given prefix counts. StartsWith is
@@ -155,13 +155,13 @@ Public Class frm_TARGET
         For Each proctest As Process In procs
 
             If proctest.ProcessName.StartsWith(name) Then
-                isprocessrunnning = True
+                isprocessrunning = True
                 Exit Function
             End If
 
         Next
 
-        isprocessrunnning = False
+        isprocessrunning = False
 
     End Function
     ''' <summary>
