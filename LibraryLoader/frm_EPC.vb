@@ -19,15 +19,15 @@ Public Class frm_EPC
         ' shows the launch message and closes the form.
         On Error GoTo err_man
 
-        Dim oEPCApp1
+        Dim oEPCApp
         Dim objects() As String
 
         ' The design program is started or connected through COM, made visible and handed to the
         ' user, then the reference is released at once.
-        oEPCApp1 = CreateObject("easypc.application")
-        oEPCApp1.Show() ' make it visible
-        oEPCApp1.SetUserCtrl()
-        Runtime.InteropServices.Marshal.FinalReleaseComObject(oEPCApp1)
+        oEPCApp = CreateObject("easypc.application")
+        oEPCApp.Show() ' make it visible
+        oEPCApp.SetUserCtrl()
+        Runtime.InteropServices.Marshal.FinalReleaseComObject(oEPCApp)
 
 
         cbo_PrtLib.Items.Clear()

@@ -30,37 +30,37 @@ Public Class frm_UserDetails
         End If
 
         If lbl_Required.Text = Nothing Then
-            Dim flag As String = checkUserDetails(txt_Email.Text, txt_Password.Text)
-            If Mid(flag, 1, 9) = "Success: " Then
-                Dim field4 As String = Nothing
-                Dim field3 As String = Nothing
+            Dim result As String = checkUserDetails(txt_Email.Text, txt_Password.Text)
+            If Mid(result, 1, 9) = "Success: " Then
+                Dim publicAlias As String = Nothing
+                Dim lastName As String = Nothing
                 Dim xmlDoc As New XmlDocument()
-                Dim spvalues As Object = Mid(flag, 10).Split(vbCr)
+                Dim spvalues As Object = Mid(result, 10).Split(vbCr)
                 Dim iFields As Object = spvalues(0).Split(Space(1))
                 userID = iFields(0)
                 validation = iFields(1)
-                field4 = iFields(2)
+                publicAlias = iFields(2)
                 firstName = Mid(spvalues(1), 14)
-                field3 = Mid(spvalues(2), 13)
+                lastName = Mid(spvalues(2), 13)
 
                 'load existing
                 xmlDoc.Load(Application.UserAppDataPath & "\..\LibraryLoader.xml")
-                ' add new element
-                Dim newElem As XmlNode = xmlDoc.SelectSingleNode("/Settings")
-                newElem.ChildNodes(3).InnerText = userID
-                newElem.ChildNodes(5).InnerText = firstName
-                newElem.ChildNodes(6).InnerText = field3
-                newElem.ChildNodes(8).InnerText = txt_Email.Text
+                ' fill in the account's elements
+                Dim settingsNode As XmlNode = xmlDoc.SelectSingleNode("/Settings")
+                settingsNode.ChildNodes(3).InnerText = userID
+                settingsNode.ChildNodes(5).InnerText = firstName
+                settingsNode.ChildNodes(6).InnerText = lastName
+                settingsNode.ChildNodes(8).InnerText = txt_Email.Text
                 LL.lbl_Email.Text = "User Name: " & txt_Email.Text
-                newElem.ChildNodes(9).InnerText = txt_Password.Text
-                newElem.ChildNodes(10).InnerText = field4
+                settingsNode.ChildNodes(9).InnerText = txt_Password.Text
+                settingsNode.ChildNodes(10).InnerText = publicAlias
                 Dim xmlWriter As New XmlTextWriter(Application.UserAppDataPath & "\..\LibraryLoader.xml", System.Text.Encoding.ASCII)
                 xmlWriter.Formatting = Formatting.Indented
                 xmlDoc.WriteContentTo(xmlWriter)
                 xmlWriter.Close()
                 Me.Close()
             Else
-                clsTopMostMessageBox.Show("ObraTro - Library Loader", flag, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                clsTopMostMessageBox.Show("ObraTro - Library Loader", result, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
 
