@@ -77,11 +77,11 @@ Partial Public Class LL
         watchFolder.EnableRaisingEvents = False
     End Sub
     Private Sub LL_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim saUserName As String = Nothing
-        Dim saEmailAddress As String = Nothing
+        Dim userID As String = Nothing
+        Dim emailAddress As String = Nothing
         Dim downloadsFolder As String = Nothing
         Dim ReadingLL As XmlReader
-        Dim UserName As Boolean = True
+        Dim askLoginDetails As Boolean = True
         Dim llVer As String
         llVer = getVersionInfo(Mid(Application.ProductVersion, 1, 4))
         NotifyIcon1.Text = "Library Loader V" + Mid(Application.ProductVersion, 1, 4)
@@ -123,12 +123,12 @@ Partial Public Class LL
                             End If
                         Next
                     ElseIf ReadingLL.Name = "userID" Then
-                        saUserName = ReadingLL.ReadElementContentAsString
+                        userID = ReadingLL.ReadElementContentAsString
                     ElseIf ReadingLL.Name = "emailAddress" Then
-                        saEmailAddress = ReadingLL.ReadElementContentAsString
-                        If saEmailAddress <> "" Then
-                            lbl_Email.Text = "User Name: " + saEmailAddress
-                            UserName = False
+                        emailAddress = ReadingLL.ReadElementContentAsString
+                        If emailAddress <> "" Then
+                            lbl_Email.Text = "User Name: " + emailAddress
+                            askLoginDetails = False
                         End If
                     End If
                 End If
@@ -140,13 +140,13 @@ Partial Public Class LL
         End If
         ' In Visual Basic a string equals Nothing when it is empty too, so a blank userID counts
         ' as missing.
-        If saUserName = Nothing Then
-            UserName = False
+        If userID = Nothing Then
+            askLoginDetails = False
         End If
         txt_watchpath.Text = downloadsFolder
         UpdateXML()
         ' This is only True when a userID was read and no non-empty email address was found.
-        If UserName And llVer <> Nothing Then
+        If askLoginDetails And llVer <> Nothing Then
             TopMost = False
             frm_UserDetails.ShowDialog()
             TopMost = True
@@ -160,7 +160,7 @@ Partial Public Class LL
         End If
 
         StartWatching()
-        If saUserName = Nothing Then
+        If userID = Nothing Then
             Dim epwFileName As String = Nothing
             Dim webPrefix As String = "0"
             Dim partID As String
@@ -224,18 +224,18 @@ Partial Public Class LL
                 ' The extracted .epw is only needed for its "w=" value and is deleted once read.
                 If epwFileName <> Nothing Then Kill(epwFileName)
 
-                Dim ReadingLL1 As New XmlDocument
-                ReadingLL1.XmlResolver = Nothing
+                Dim settingsDoc As New XmlDocument
+                settingsDoc.XmlResolver = Nothing
 
-                ReadingLL1.Load(Application.UserAppDataPath + "\..\LibraryLoader.xml")
+                settingsDoc.Load(Application.UserAppDataPath + "\..\LibraryLoader.xml")
                 ' The node is picked by position, not by name. Index 12 is the thirteenth child
                 ' under Settings, and comments count as children. Adding, removing or reordering
                 ' any earlier element changes which setting receives webPrefix.
-                ReadingLL1.SelectSingleNode("/Settings").ChildNodes(12).InnerText = webPrefix
-                Dim xmlw_LL1 As New XmlTextWriter(Application.UserAppDataPath + "\..\LibraryLoader.xml", System.Text.Encoding.UTF8)
-                xmlw_LL1.Formatting = Formatting.Indented
-                ReadingLL1.WriteContentTo(xmlw_LL1)
-                xmlw_LL1.Close()
+                settingsDoc.SelectSingleNode("/Settings").ChildNodes(12).InnerText = webPrefix
+                Dim settingsWriter As New XmlTextWriter(Application.UserAppDataPath + "\..\LibraryLoader.xml", System.Text.Encoding.UTF8)
+                settingsWriter.Formatting = Formatting.Indented
+                settingsDoc.WriteContentTo(settingsWriter)
+                settingsWriter.Close()
             End If
 
             If Not System.IO.File.Exists(Application.UserAppDataPath + "\..\DSPCB.xml") Then
@@ -280,18 +280,18 @@ Partial Public Class LL
 
 ShowRegistration:
             If llVer <> Nothing Then
-                Dim updateFrm = New frm_Register With {.WebPrefix = webPrefix, .partID = partID}
-                updateFrm.ShowDialog()
+                Dim registerForm = New frm_Register With {.WebPrefix = webPrefix, .partID = partID}
+                registerForm.ShowDialog()
             Else
-                Dim updateFrmlnk = New frm_WebRegister
+                Dim webRegisterForm = New frm_WebRegister
                 If webPrefix = "0" Then
-                    updateFrmlnk.WebAddress = "https://partsportal.example/register.php?f=ll"
+                    webRegisterForm.WebAddress = "https://partsportal.example/register.php?f=ll"
                 Else
                     ' webPrefix becomes the host prefix here. "0" is the value left when no "w=" line
                     ' was found, and it selects the bare host.
-                    updateFrmlnk.WebAddress = "https://" + webPrefix + ".partsportal.example/register.php?f=ll"
+                    webRegisterForm.WebAddress = "https://" + webPrefix + ".partsportal.example/register.php?f=ll"
                 End If
-                updateFrmlnk.ShowDialog()
+                webRegisterForm.ShowDialog()
             End If
         End If
         lbl_DnldLog.Text = "History since " & Format(Now(), "HH:mm on dd/MM/yyyy")
